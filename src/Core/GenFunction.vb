@@ -7,6 +7,9 @@ Namespace Cylaza.Sysatro.CAS.Core
     ''' <summary>Date handling, client scripts and logging shared by the blood bank pages.</summary>
     Public Class GenFunction
 
+        ''' <summary>Requests log at the same time; one append at a time.</summary>
+        Private Shared ReadOnly LogLock As New Object()
+
         ''' <summary>
         ''' A Date passes as it is; text is read in the given format, or in its date part alone
         ''' ("dd/MM/yyyy" of "dd/MM/yyyy hh:mm:ss tt"), in the invariant culture. Returns False and
@@ -48,8 +51,10 @@ Namespace Cylaza.Sysatro.CAS.Core
         ''' </summary>
         Public Sub AddToLogFile(ByVal message As String, ByVal ex As Exception, ByVal userCode As String, ByVal screen As String)
             Dim logFile As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, ConfigurationManager.AppSettings("LogFile"))
-            Directory.CreateDirectory(Path.GetDirectoryName(logFile))
-            File.AppendAllText(logFile, String.Format("{0:yyyy-MM-dd HH:mm:ss} {1} {2} {3}{4}{5}{4}", Now, userCode, screen, message, Environment.NewLine, ex))
+            SyncLock LogLock
+                Directory.CreateDirectory(Path.GetDirectoryName(logFile))
+                File.AppendAllText(logFile, String.Format("{0:yyyy-MM-dd HH:mm:ss} {1} {2} {3}{4}{5}{4}", Now, userCode, screen, message, Environment.NewLine, ex))
+            End SyncLock
         End Sub
 
     End Class
