@@ -938,6 +938,7 @@ Partial Class BloodBank_EnterComponentWiseDetails
                     ' component code as RootComponentCode.
                     Dim rptclht As Repeater = DirectCast(_ReItemSele.Items(I).FindControl("rptr_CompAlter"), Repeater)
                     If rptclht.Items.Count > 0 Then
+                        _ComponentSeperationSubDETAILList = New List(Of BloodBankComponentSeperationDETAILDto)
                         Dim _innerRptrSele As Repeater = rptclht
                         For ut As Integer = 0 To rptclht.Items.Count - 1
                             _ComponentSeperationSubDETAILDto = New BloodBankComponentSeperationDETAILDto
