@@ -392,7 +392,6 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         updPanel1 = ctl
         ctl.ContentTemplate = New CompiledTemplateBuilder(AddressOf __BuildControl__control12)
         ctl.ID = "updPanel1"
-        CType(ctl, IAttributeAccessor).SetAttribute("style", "width: 100%; height: 100%; box-sizing: border-box;")
         result = ctl
         Return result
     End Function

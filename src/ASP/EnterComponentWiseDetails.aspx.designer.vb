@@ -7,6 +7,7 @@ Namespace ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Partial Public Class bloodbank_entercomponentwisedetails_aspx
         Inherits Global.BloodBank_EnterComponentWiseDetails
+        Implements Global.System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
 

@@ -177,7 +177,6 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         UPDpanel = ctrl
         ctrl.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control9))
         ctrl.ID = "UPDpanel"
-        CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 100%; height: 100%; box-sizing: border-box;")
         result = ctrl
         Return result
     End Function
