@@ -22,11 +22,11 @@ Module TestData
         End Using
     End Function
 
-    ''' <summary>A bleeding of group A positive, 450 ml, bled bleedDaysAgo days ago; returns its code.</summary>
-    Function InsertBleeding(Optional bleedDaysAgo As Integer = 1) As Integer
+    ''' <summary>A bleeding of 450.4 ml, of the group (A positive by default), bled bleedDaysAgo days ago; returns its code.</summary>
+    Function InsertBleeding(Optional bleedDaysAgo As Integer = 1, Optional bloodGroup As String = "APOS") As Integer
         Return CInt(Sql("INSERT INTO bb_bleeding_details (bbbd_hocode, bbbd_bleeddate, bbbd_wholebloodbagno, bbbd_regptno, bbbd_rack, bbbd_bloodvolume, " &
-                        "bbbd_segmentno, bbbd_lotno, bbbd_bgc_code) VALUES (@p0, current_date - @p1, @p2, 'REG1', 'Rack 1', 450.4, @p3, 'LOT1', 'APOS') RETURNING bbbd_code",
-                        HoCode, bleedDaysAgo, Unique("WB"), Unique("SG")))
+                        "bbbd_segmentno, bbbd_lotno, bbbd_bgc_code) VALUES (@p0, current_date - @p1, @p2, 'REG1', 'Rack 1', 450.4, @p3, 'LOT1', @p4) RETURNING bbbd_code",
+                        HoCode, bleedDaysAgo, Unique("WB"), Unique("SG"), If(bloodGroup, CObj(DBNull.Value))))
     End Function
 
 End Module
