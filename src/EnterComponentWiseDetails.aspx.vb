@@ -1240,7 +1240,7 @@ Partial Class BloodBank_EnterComponentWiseDetails
                     _GenFunc.RunScript(Me, "$('#rptItemSelection_txtComponentRack').removeClass('Mandatory');", True)
                 End If
             Else
-                Me.ViewState("Madatory") = Nothing
+                Me.ViewState("Mandatory") = Nothing
                 _GenFunc.RunScript(Me, "$('#rptItemSelection_txtComponentRack').removeClass('Mandatory');", True)
             End If
         Catch ex As Exception
