@@ -1521,8 +1521,8 @@ Partial Class BloodBank_EnterComponentWiseDetails
                     RunScript("SetDatatable();", True)
                     hidTotalBloodUtrilized.Value = CType(0, String)
                     Dim _TotalUtrilizedBloodQty As Integer = 0
-                    For K As Integer = 0 To _childRepeater.Items.Count - 1
-                        _TotalUtrilizedBloodQty = Math.Round(Val(DirectCast(_childRepeater.Items(K).FindControl("hidComponentBloodVolume"), HtmlInputHidden).Value))
+                    For K As Integer = 0 To rptItemSelection.Items.Count - 1
+                        _TotalUtrilizedBloodQty = Math.Round(Val(DirectCast(rptItemSelection.Items(K).FindControl("hidComponentBloodVolume"), HtmlInputHidden).Value))
                         If _TotalUtrilizedBloodQty > 0 Then
                             hidTotalBloodUtrilized.Value = Val(hidTotalBloodUtrilized.Value) + _TotalUtrilizedBloodQty
                         End If
