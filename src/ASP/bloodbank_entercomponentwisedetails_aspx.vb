@@ -1,543 +1,319 @@
-Imports System.Globalization
+Imports System.Web
 Imports System.Web.UI
 Imports System.Web.UI.HtmlControls
 Imports System.Web.UI.WebControls
 
 Namespace ASP
-    Partial Public Class bloodbank_entercomponentwisedetails_aspx
-        Inherits Global.BloodBank_EnterComponentWiseDetails
+Partial Public Class bloodbank_entercomponentwisedetails_aspx
+    Inherits Global.BloodBank_EnterComponentWiseDetails
 
-        ''' <summary>
-        ''' DebuggerNonUserCode makes the debugger step over this builder. To inspect per-row
-        ''' values, break in the DataBinding handlers.
-        ''' </summary>
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControlhdnrow() As HtmlInputHidden
-            Dim result As HtmlInputHidden
-            Dim control As New HtmlInputHidden()
-            ' hdnrow is the only control here assigned to a page field. The controls built for the
-            ' repeater template are created once per item, so they are reached through each
-            ' RepeaterItem, not through page fields.
-            hdnrow = control
-            control.TemplateControl = Me
-            CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
-            control.ID = "hdnrow"
-            result = control
-            Return result
-        End Function
+    ''' <summary>
+    ''' Builds the Clear button as a plain client-side input. Its "type" is "button", so clicking it
+    ''' does not submit the form.
+    ''' </summary>
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Private Function __BuildControlbtnRegClear() As HtmlInputButton
+        Dim result As HtmlInputButton
+        Dim ctrl As HtmlInputButton = New HtmlInputButton()
+        ' The page field is assigned before the control is configured, so code elsewhere on the
+        ' page sees this same instance.
+        btnRegClear = ctrl
+        ' This button sits inside the update panel's template, so it is tied back to the page
+        ' explicitly.
+        ctrl.TemplateControl = Me
+        ctrl.ID = "btnRegClear"
+        CType(ctrl, IAttributeAccessor).SetAttribute("type", "button")
+        ' The access key must match the "Alt+C" shown in the caption. Changing one without the
+        ' other misleads users.
+        CType(ctrl, IAttributeAccessor).SetAttribute("accesskey", "C")
+        CType(ctrl, IAttributeAccessor).SetAttribute("title", "Click to clear")
+        CType(ctrl, IAttributeAccessor).SetAttribute("class", "NewButton")
+        ctrl.Value = "Clear [Alt+C]"
+        CType(ctrl, IAttributeAccessor).SetAttribute("style", "height: 35px; width: 90px;")
+        result = ctrl
+        Return result
+    End Function
 
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control14() As Label
-            Dim result As Label
-            Dim control As New Label()
-            control.TemplateControl = Me
-            ' The stylesheet skin is applied before the ID, style and text are set. This keeps the
-            ' values given here ahead of the theme's defaults.
-            control.ApplyStyleSheetSkin(Me)
-            CType(control, IAttributeAccessor).SetAttribute("Style", "background-color: transparent; color: #898A8B;")
-            control.ID = "LBLbagno"
-            ' The label renders as an empty span until Text is assigned. Nothing in its binding
-            ' fills it.
-            control.Text = ""
-            result = control
-            Return result
-        End Function
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Private Function __BuildControlbtnRegClose() As HtmlInputButton
+        Dim result As HtmlInputButton
+        Dim ctrl As HtmlInputButton = New HtmlInputButton()
+        btnRegClose = ctrl
+        ctrl.TemplateControl = Me
+        ctrl.ID = "btnRegClose"
+        CType(ctrl, IAttributeAccessor).SetAttribute("type", "button")
+        ' The access key must match the "Alt+O" in the caption.
+        CType(ctrl, IAttributeAccessor).SetAttribute("accesskey", "O")
+        CType(ctrl, IAttributeAccessor).SetAttribute("title", "Click to close")
+        CType(ctrl, IAttributeAccessor).SetAttribute("class", "NewButton")
+        ctrl.Value = "Close [Alt+O]"
+        CType(ctrl, IAttributeAccessor).SetAttribute("style", "height: 35px; width: 90px;")
+        result = ctrl
+        Return result
+    End Function
 
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control15() As HtmlTableCell
-            Dim result As HtmlTableCell
-            Dim control As New HtmlTableCell("th")
-            control.TemplateControl = Me
-            CType(control, IAttributeAccessor).SetAttribute("style", "width: 5px;")
-            control.Align = "center"
-            control.ID = "hdrSeperation"
-            Dim parser As IParserAccessor = control
-            ' The non-breaking space gives the 5px separator header cell content, so it is not an
-            ' empty cell.
-            parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                                                    &nbsp;" & vbCrLf & "                                                                "))
-            result = control
-            Return result
-        End Function
+    ''' <summary>
+    ''' Fills the update panel's content. Controls are added in render order, and the literals
+    ''' between them carry the surrounding markup. Each resource literal reads a contiguous slice of
+    ''' the shared text. For example, 64952 + 1304 = 66256, which is where the next slice starts.
+    ''' Reordering these calls or changing an offset or length breaks the markup.
+    ''' </summary>
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Private Sub __BuildControl__control9(ByVal __ctrl As Control)
+        Dim donorIdHidden As HtmlInputHidden
+        Dim expiryDateText, processedDateText, processedByText As HtmlInputText
+        Dim bleededByHidden As HtmlInputHidden
+        Dim lotNoText As HtmlInputText
+        Dim bloodGroupsList, bloodPolarityList As DropDownList
+        Dim labResultButton As HtmlInputButton
+        Dim bleedingInfoPanel As Panel
+        Dim repeaterDiv As HtmlGenericControl
+        Dim regPtNoHidden As HtmlInputHidden
+        Dim updateExpiryDateButton As HtmlInputButton
+        Dim editValHidden, totalBloodUtilizedHidden, bagGenTypeHidden As HtmlInputHidden
+        Dim barCodeButton, registrationButton, regClearButton, regCloseButton As HtmlInputButton
+        Dim bleededCodeText As HtmlInputText
+        Dim headerCodeHidden As HtmlInputHidden
+        Dim bleededDateText, wholeBloodBagNoText As HtmlInputText
+        Dim wholeBloodBagNoHidden As HtmlInputHidden
+        Dim rackText, bloodVolumeText As HtmlInputText
+        Dim parser As IParserAccessor = __ctrl
+        ' Whitespace-only literals keep the rendered spacing of the markup.
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    "))
+        donorIdHidden = __BuildControlhidDonorId()
+        parser.AddParsedSubObject(donorIdHidden)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    "))
+        regPtNoHidden = __BuildControlhidRegptno()
+        parser.AddParsedSubObject(regPtNoHidden)
+        ' Read as ASCII-only text from the shared resource.
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(64952, 1304, True))
+        bleededCodeText = __BuildControltxtBleededCode()
+        parser.AddParsedSubObject(bleededCodeText)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                            "))
+        headerCodeHidden = __BuildControlhidHeaderCode()
+        parser.AddParsedSubObject(headerCodeHidden)
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(66256, 340, True))
+        bleededDateText = __BuildControltxtBleededDate()
+        parser.AddParsedSubObject(bleededDateText)
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(66596, 423, True))
+        wholeBloodBagNoText = __BuildControltxtWholeBloodBagNo()
+        parser.AddParsedSubObject(wholeBloodBagNoText)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                            "))
+        wholeBloodBagNoHidden = __BuildControlhidWholeBloodBagNo()
+        parser.AddParsedSubObject(wholeBloodBagNoHidden)
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(67019, 351, True))
+        rackText = __BuildControltxtRack()
+        parser.AddParsedSubObject(rackText)
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(67370, 425, True))
+        bloodVolumeText = __BuildControltxtBloodVolume()
+        parser.AddParsedSubObject(bloodVolumeText)
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(67795, 415, True))
+        expiryDateText = __BuildControltxtExpiryDate()
+        parser.AddParsedSubObject(expiryDateText)
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(68210, 469, True))
+        processedDateText = __BuildControltxtProcessedDate()
+        parser.AddParsedSubObject(processedDateText)
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(68679, 364, True))
+        processedByText = __BuildControltxtProcessedBy()
+        parser.AddParsedSubObject(processedByText)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                            "))
+        bleededByHidden = __BuildControlhidBleededBy()
+        parser.AddParsedSubObject(bleededByHidden)
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(69043, 417, True))
+        lotNoText = __BuildControltxtLotNo()
+        parser.AddParsedSubObject(lotNoText)
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(69460, 289, True))
+        bloodGroupsList = __BuildControlDRPbloodGroups()
+        parser.AddParsedSubObject(bloodGroupsList)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                            RH Typing" & vbCrLf & "                                            "))
+        bloodPolarityList = __BuildControlDRPBloodPolarity()
+        parser.AddParsedSubObject(bloodPolarityList)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                            " & vbCrLf & "                                            "))
+        labResultButton = __BuildControlbtnLabresult()
+        parser.AddParsedSubObject(labResultButton)
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(69749, 256, True))
+        bleedingInfoPanel = __BuildControlPNLBleedingInfo()
+        parser.AddParsedSubObject(bleedingInfoPanel)
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(70005, 258, True))
+        repeaterDiv = __BuildControldivRepeater()
+        parser.AddParsedSubObject(repeaterDiv)
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(70263, 437, True))
+        updateExpiryDateButton = __BuildControlbtnUpdateExpiryDate()
+        parser.AddParsedSubObject(updateExpiryDateButton)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            "))
+        editValHidden = __BuildControlhidEditval()
+        parser.AddParsedSubObject(editValHidden)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            "))
+        totalBloodUtilizedHidden = __BuildControlhidTotalBloodUtrilized()
+        parser.AddParsedSubObject(totalBloodUtilizedHidden)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            "))
+        bagGenTypeHidden = __BuildControlhdnBagGenType()
+        parser.AddParsedSubObject(bagGenTypeHidden)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            "))
+        barCodeButton = __BuildControlbtnbarCode()
+        parser.AddParsedSubObject(barCodeButton)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            "))
+        registrationButton = __BuildControlbtnRegistration()
+        parser.AddParsedSubObject(registrationButton)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            "))
+        regClearButton = __BuildControlbtnRegClear()
+        parser.AddParsedSubObject(regClearButton)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            "))
+        regCloseButton = __BuildControlbtnRegClose()
+        parser.AddParsedSubObject(regCloseButton)
+        ' These closing tags pair with opening tags in earlier resource text. They must stay in
+        ' step with those tags.
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                    </div>" & vbCrLf & "                "))
+    End Sub
 
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Sub __BuildControl__control13(ByVal parentControl As Control)
-            Dim bagNoLabel As Label
-            Dim separatorCell As HtmlTableCell
-            Dim parser As IParserAccessor = parentControl
-            ' The three literal chunks are offset and length pairs into the page's string
-            ' resource, and they run back to back: 48428 + 1416 = 49844, and 49844 + 1839 = 51683.
-            ' That places the bag number label and the separator cell exactly between them.
-            ' Changing one pair without the others splits the surrounding HTML in the wrong place.
-            ' True marks each chunk as ASCII only.
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(48428, 1416, True))
-            bagNoLabel = __BuildControl__control14()
-            parser.AddParsedSubObject(bagNoLabel)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(49844, 1839, True))
-            separatorCell = __BuildControl__control15()
-            parser.AddParsedSubObject(separatorCell)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(51683, 687, True))
-        End Sub
+    ''' <summary>
+    ''' The fields of controls inside this panel are set only when the content template runs. That
+    ''' is when the panel instantiates the template, not when the panel is created.
+    ''' </summary>
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Private Function __BuildControlUPDpanel() As UpdatePanel
+        Dim result As UpdatePanel
+        Dim ctrl As UpdatePanel = New UpdatePanel()
+        UPDpanel = ctrl
+        ctrl.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control9))
+        ctrl.ID = "UPDpanel"
+        result = ctrl
+        Return result
+    End Function
 
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control17() As DataBoundLiteralControl
-            Dim result As DataBoundLiteralControl
-            ' The control holds two static strings and one bound slot. It renders static 0, then
-            ' bound 0, then static 1, so the serial number lands inside the cell opened by static
-            ' 0.
-            Dim control As New DataBoundLiteralControl(2, 1)
-            control.TemplateControl = Me
-            ' This string opens the table row and its first cell. The next literal in the item
-            ' closes that cell and opens the following one, so the tags balance only across
-            ' consecutive controls. Reordering or dropping one of these builders breaks the row
-            ' markup.
-            control.SetStaticString(0, vbCrLf & "                                                    <tr class="""" style=""height: 30px;"">" & vbCrLf & "                                                        <td width=""2%"">" & vbCrLf & "                                                            ")
-            control.SetStaticString(1, vbCrLf & "                                                            ")
-            ' The handler is attached per instance. Each repeater item gets its own literal, and
-            ' the handler fills it once per bind of that item.
-            AddHandler control.DataBinding, AddressOf __DataBind__control17
-            result = control
-            Return result
-        End Function
+    ''' <summary>
+    ''' This hidden field sits outside the update panel, so partial refreshes of the panel do not
+    ''' re-render it.
+    ''' </summary>
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Private Function __BuildControlhdnSegmentNo() As HtmlInputHidden
+        Dim result As HtmlInputHidden
+        Dim ctrl As HtmlInputHidden = New HtmlInputHidden()
+        hdnSegmentNo = ctrl
+        CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
+        ctrl.ID = "hdnSegmentNo"
+        result = ctrl
+        Return result
+    End Function
 
-        ''' <summary>
-        ''' This handler carries no DebuggerNonUserCode attribute, unlike the builders. Breakpoints
-        ''' set here are hit for every bound row.
-        ''' </summary>
-        Public Sub __DataBind__control17(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-            ' DataItem is set only while the repeater is binding, so this handler does its work
-            ' only on DataBind. On a postback without rebinding, the literal restores its text
-            ' from view state, and the hidden fields take their posted values instead.
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As DataBoundLiteralControl = control
-            Dim index As Integer = 0
-            Dim dataItem As Object = item.DataItem
-            ' Convert.ToString turns a null or DBNull column into an empty string, so a row
-            ' without a serial number shows an empty cell instead of failing. The column is looked
-            ' up by name at run time on an Object, so a misspelt name is caught only when a row is
-            ' bound.
-            target.SetDataBoundString(index, Convert.ToString(dataItem("SLno"), CultureInfo.CurrentCulture))
-        End Sub
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Private Function __BuildControlhdnparam() As HtmlInputHidden
+        Dim result As HtmlInputHidden
+        Dim ctrl As HtmlInputHidden = New HtmlInputHidden()
+        hdnparam = ctrl
+        CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
+        ctrl.ID = "hdnparam"
+        ' Starts as "N" on each fresh render.
+        ctrl.Value = "N"
+        result = ctrl
+        Return result
+    End Function
 
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control18() As HtmlInputHidden
-            Dim result As HtmlInputHidden
-            Dim control As New HtmlInputHidden()
-            control.TemplateControl = Me
-            CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
-            ' The same ID repeats in every repeater item. The item acts as a naming container, so
-            ' the rendered client IDs differ per row and lookups by this ID must start from the
-            ' item.
-            control.ID = "hidSLno"
-            AddHandler control.DataBinding, AddressOf __DataBinding__control18
-            result = control
-            Return result
-        End Function
+    ''' <summary>
+    ''' Hidden by default and absolutely positioned. It renders outside the update panel.
+    ''' </summary>
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Private Function __BuildControlbtnCloseImgUpload() As HtmlInputButton
+        Dim result As HtmlInputButton
+        Dim ctrl As HtmlInputButton = New HtmlInputButton()
+        btnCloseImgUpload = ctrl
+        CType(ctrl, IAttributeAccessor).SetAttribute("type", "button")
+        CType(ctrl, IAttributeAccessor).SetAttribute("class", "NewButton")
+        ctrl.ID = "btnCloseImgUpload"
+        ctrl.Value = "Back"
+        CType(ctrl, IAttributeAccessor).SetAttribute("style", "display: none; right: 3%; position: absolute; margin-top: 6px")
+        result = ctrl
+        Return result
+    End Function
 
-        Public Sub __DataBinding__control18(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
-            ' The hidden field copies the same SLno column as the visible literal so the value
-            ' returns in the form post. Both must read the same column, or the posted value and
-            ' the shown value drift apart.
-            target.Value = Convert.ToString(dataItem("SLno"), CultureInfo.CurrentCulture)
-        End Sub
+    ''' <summary>
+    ''' Form order: the script manager must come before the update panel, because an update panel
+    ''' needs a script manager already on the page.
+    ''' </summary>
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Private Function __BuildControlform1() As HtmlForm
+        Dim result As HtmlForm
+        Dim ctrl As HtmlForm = New HtmlForm()
+        form1 = ctrl
+        ctrl.ID = "form1"
+        Dim scriptManager As ScriptManager
+        Dim updatePanel As UpdatePanel
+        Dim segmentNoHidden, paramHidden As HtmlInputHidden
+        Dim closeImgUploadButton As HtmlInputButton
+        Dim parser As IParserAccessor = ctrl
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    "))
+        scriptManager = __BuildControlScriptManager1()
+        parser.AddParsedSubObject(scriptManager)
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(70700, 339, True))
+        updatePanel = __BuildControlUPDpanel()
+        parser.AddParsedSubObject(updatePanel)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "        </div>" & vbCrLf & "    </div>" & vbCrLf & "    "))
+        segmentNoHidden = __BuildControlhdnSegmentNo()
+        parser.AddParsedSubObject(segmentNoHidden)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    "))
+        paramHidden = __BuildControlhdnparam()
+        parser.AddParsedSubObject(paramHidden)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    "))
+        closeImgUploadButton = __BuildControlbtnCloseImgUpload()
+        parser.AddParsedSubObject(closeImgUploadButton)
+        ' These frames are plain markup, not server controls, so server code cannot reach them by
+        ' ID.
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    <iframe id=""divPhotoCapture"" style=""padding: 0px 0px 0px 0px; display: none;""></iframe>" & vbCrLf & "    <iframe id=""CallingPageDiv1"" style=""width: 700px; height: 600px; border: 0px; display: none"">" & vbCrLf & "    </iframe>" & vbCrLf & "    "))
+        result = ctrl
+        Return result
+    End Function
 
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control19() As DataBoundLiteralControl
-            Dim result As DataBoundLiteralControl
-            Dim control As New DataBoundLiteralControl(2, 1)
-            control.TemplateControl = Me
-            control.SetStaticString(0, vbCrLf & "                                                        </td>" & vbCrLf & "                                                        <td style=""width: 10%;"" align=""left"">" & vbCrLf & "                                                            ")
-            control.SetStaticString(1, vbCrLf & "                                                            ")
-            AddHandler control.DataBinding, AddressOf __DataBind__control19
-            result = control
-            Return result
-        End Function
+    ''' <summary>
+    ''' Builds the whole page tree in document order: doctype, head, resource text, title div, form,
+    ''' closing tags.
+    ''' </summary>
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Private Sub __BuildControlTree(ByVal __ctrl As bloodbank_entercomponentwisedetails_aspx)
+        ' Culture is set before any control is built, so culture-dependent setup sees the right
+        ' culture.
+        InitializeCulture()
+        Dim head As HtmlHead
+        Dim patientTitleDiv As HtmlGenericControl
+        Dim form As HtmlForm
+        Dim parser As IParserAccessor = __ctrl
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbCrLf & "<!DOCTYPE html PUBLIC ""-//W3C//DTD XHTML 1.0 Transitional//EN"" ""http://www.w3.org/TR/xhtml1/DTD/xhtml1-transitional.dtd"">" & vbCrLf & "<html xmlns=""http://www.w3.org/1999/xhtml"">" & vbCrLf))
+        head = __BuildControl__control2()
+        parser.AddParsedSubObject(head)
+        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(71039, 458, True))
+        patientTitleDiv = __BuildControldivPatientTitle()
+        parser.AddParsedSubObject(patientTitleDiv)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    "))
+        form = __BuildControlform1()
+        parser.AddParsedSubObject(form)
+        ' Closes body and html. The body tag opens inside earlier resource text, so these must
+        ' stay paired.
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "</body>" & vbCrLf & "</html>" & vbCrLf))
+    End Sub
 
-        Public Sub __DataBind__control19(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As DataBoundLiteralControl = control
-            Dim index As Integer = 0
-            Dim dataItem As Object = item.DataItem
-            ' ComponentName fills the second cell and is copied into hidComponentName below. The
-            ' display and the hidden copy must read the same column.
-            target.SetDataBoundString(index, Convert.ToString(dataItem("ComponentName"), CultureInfo.CurrentCulture))
-        End Sub
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub FrameworkInitialize()
+        MyBase.FrameworkInitialize()
+        Me.SetStringResourcePointer(__stringResource, 0)
+        __BuildControlTree(Me)
+        AddWrappedFileDependencies(__fileDependencies)
+        ' Turns on request validation after the tree is built. Request collections are then
+        ' checked when they are read, and a check that fails throws.
+        Request.ValidateInput()
+    End Sub
 
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control20() As HtmlInputHidden
-            Dim result As HtmlInputHidden
-            Dim control As New HtmlInputHidden()
-            control.TemplateControl = Me
-            CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
-            control.ID = "hidComponentName"
-            AddHandler control.DataBinding, AddressOf __DataBinding__control20
-            result = control
-            Return result
-        End Function
+    ''' <summary>
+    ''' A fixed value that identifies this page type. It takes part in view state validation, so a
+    ''' different value rejects view state posted from pages rendered earlier.
+    ''' </summary>
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Public Overrides Function GetTypeHashCode() As Integer
+        Dim result As Integer = -2135723099
+        Return result
+    End Function
 
-        Public Sub __DataBinding__control20(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
-            target.Value = Convert.ToString(dataItem("ComponentName"), CultureInfo.CurrentCulture)
-        End Sub
-
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control21() As HtmlInputHidden
-            Dim result As HtmlInputHidden
-            Dim control As New HtmlInputHidden()
-            control.TemplateControl = Me
-            CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
-            control.ID = "hidComponentCode"
-            AddHandler control.DataBinding, AddressOf __DataBinding__control21
-            result = control
-            Return result
-        End Function
-
-        Public Sub __DataBinding__control21(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
-            ' ComponentCode is not displayed; the cell shows ComponentName instead. The code
-            ' reaches the post only through this field.
-            target.Value = Convert.ToString(dataItem("ComponentCode"), CultureInfo.CurrentCulture)
-        End Sub
-
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control22() As DataBoundLiteralControl
-            Dim result As DataBoundLiteralControl
-            Dim control As New DataBoundLiteralControl(2, 1)
-            control.TemplateControl = Me
-            control.SetStaticString(0, vbCrLf & "                                                        </td>" & vbCrLf & "                                                        <td style=""width: 10%;"" align=""left"">" & vbCrLf & "                                                            ")
-            control.SetStaticString(1, vbCrLf & "                                                            ")
-            AddHandler control.DataBinding, AddressOf __DataBind__control22
-            result = control
-            Return result
-        End Function
-
-        Public Sub __DataBind__control22(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As DataBoundLiteralControl = control
-            Dim index As Integer = 0
-            Dim dataItem As Object = item.DataItem
-            ' TypeName fills the third cell and is copied into hidTypeName below, under the same
-            ' pairing rule.
-            target.SetDataBoundString(index, Convert.ToString(dataItem("TypeName"), CultureInfo.CurrentCulture))
-        End Sub
-
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control23() As HtmlInputHidden
-            Dim result As HtmlInputHidden
-            Dim control As New HtmlInputHidden()
-            control.TemplateControl = Me
-            CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
-            control.ID = "hidTypeName"
-            AddHandler control.DataBinding, AddressOf __DataBinding__control23
-            result = control
-            Return result
-        End Function
-
-        Public Sub __DataBinding__control23(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
-            target.Value = Convert.ToString(dataItem("TypeName"), CultureInfo.CurrentCulture)
-        End Sub
-
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control24() As HtmlInputHidden
-            Dim result As HtmlInputHidden
-            Dim control As New HtmlInputHidden()
-            control.TemplateControl = Me
-            CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
-            control.ID = "hidTypeCode"
-            AddHandler control.DataBinding, AddressOf __DataBinding__control24
-            result = control
-            Return result
-        End Function
-
-        Public Sub __DataBinding__control24(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
-            ' TypeCode is not displayed; the cell shows TypeName instead. The code reaches the
-            ' post only through this field.
-            target.Value = Convert.ToString(dataItem("TypeCode"), CultureInfo.CurrentCulture)
-        End Sub
-
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control25() As DataBoundLiteralControl
-            Dim result As DataBoundLiteralControl
-            Dim control As New DataBoundLiteralControl(2, 1)
-            control.TemplateControl = Me
-            control.SetStaticString(0, vbCrLf & "                                                        </td>" & vbCrLf & "                                                        <td style=""width: 12%;"" align=""left"">" & vbCrLf & "                                                            ")
-            control.SetStaticString(1, vbCrLf & "                                                            ")
-            AddHandler control.DataBinding, AddressOf __DataBind__control25
-            result = control
-            Return result
-        End Function
-
-        Public Sub __DataBind__control25(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As DataBoundLiteralControl = control
-            Dim index As Integer = 0
-            Dim dataItem As Object = item.DataItem
-            ' BagNo fills the bag number cell and is copied into hidBagNo below. The unformatted
-            ' value is kept separately.
-            target.SetDataBoundString(index, Convert.ToString(dataItem("BagNo"), CultureInfo.CurrentCulture))
-        End Sub
-
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control26() As HtmlInputHidden
-            Dim result As HtmlInputHidden
-            Dim control As New HtmlInputHidden()
-            control.TemplateControl = Me
-            CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
-            control.ID = "hidBagNo"
-            AddHandler control.DataBinding, AddressOf __DataBinding__control26
-            result = control
-            Return result
-        End Function
-
-        Public Sub __DataBinding__control26(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
-            target.Value = Convert.ToString(dataItem("BagNo"), CultureInfo.CurrentCulture)
-        End Sub
-
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control27() As HtmlInputHidden
-            Dim result As HtmlInputHidden
-            Dim control As New HtmlInputHidden()
-            control.TemplateControl = Me
-            CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
-            control.ID = "hidUnformattedBagNo"
-            AddHandler control.DataBinding, AddressOf __DataBinding__control27
-            result = control
-            Return result
-        End Function
-
-        Public Sub __DataBinding__control27(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
-            ' This field reads UnformattedBagNo, a separate column from the BagNo shown in the
-            ' cell and kept in hidBagNo. The two columns are not interchangeable when the posted
-            ' row is read.
-            target.Value = Convert.ToString(dataItem("UnformattedBagNo"), CultureInfo.CurrentCulture)
-        End Sub
-
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control28() As DataBoundLiteralControl
-            Dim result As DataBoundLiteralControl
-            Dim control As New DataBoundLiteralControl(2, 1)
-            control.TemplateControl = Me
-            control.SetStaticString(0, vbCrLf & "                                                        </td>" & vbCrLf & "                                                        <td style=""width: 10%;"" align=""right"">" & vbCrLf & "                                                            ")
-            control.SetStaticString(1, vbCrLf & "                                                            ")
-            AddHandler control.DataBinding, AddressOf __DataBind__control28
-            result = control
-            Return result
-        End Function
-
-        Public Sub __DataBind__control28(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As DataBoundLiteralControl = control
-            Dim index As Integer = 0
-            Dim dataItem As Object = item.DataItem
-            target.SetDataBoundString(index, Convert.ToString(dataItem("BloodVolume"), CultureInfo.CurrentCulture))
-        End Sub
-
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control29() As HtmlInputHidden
-            Dim result As HtmlInputHidden
-            Dim control As New HtmlInputHidden()
-            control.TemplateControl = Me
-            CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
-            control.ID = "hidComponentBloodVolume"
-            AddHandler control.DataBinding, AddressOf __DataBinding__control29
-            result = control
-            Return result
-        End Function
-
-        Public Sub __DataBinding__control29(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
-            ' BloodVolume is formatted with the current culture. A volume such as 12.5 therefore
-            ' posts back as "12,5" under a culture that uses a comma as the decimal separator, so
-            ' code reading this field must parse it with that same culture.
-            target.Value = Convert.ToString(dataItem("BloodVolume"), CultureInfo.CurrentCulture)
-        End Sub
-
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control30() As DataBoundLiteralControl
-            Dim result As DataBoundLiteralControl
-            Dim control As New DataBoundLiteralControl(2, 1)
-            control.TemplateControl = Me
-            control.SetStaticString(0, vbCrLf & "                                                        </td>" & vbCrLf & "                                                        <td style=""width: 12%;"" align=""right"">" & vbCrLf & "                                                            ")
-            control.SetStaticString(1, vbCrLf & "                                                            ")
-            AddHandler control.DataBinding, AddressOf __DataBind__control30
-            result = control
-            Return result
-        End Function
-
-        Public Sub __DataBind__control30(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As DataBoundLiteralControl = control
-            Dim index As Integer = 0
-            Dim dataItem As Object = item.DataItem
-            target.SetDataBoundString(index, Convert.ToString(dataItem("BloodPer"), CultureInfo.CurrentCulture))
-        End Sub
-
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control31() As HtmlInputHidden
-            Dim result As HtmlInputHidden
-            Dim control As New HtmlInputHidden()
-            control.TemplateControl = Me
-            CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
-            control.ID = "HidBloodPer"
-            AddHandler control.DataBinding, AddressOf __DataBinding__control31
-            result = control
-            Return result
-        End Function
-
-        Public Sub __DataBinding__control31(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
-            ' BloodPer follows the same culture rule as the volume. A fractional share is written
-            ' with the current culture's decimal separator and must be parsed back the same way.
-            target.Value = Convert.ToString(dataItem("BloodPer"), CultureInfo.CurrentCulture)
-        End Sub
-
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control32() As Label
-            Dim result As Label
-            Dim control As New Label()
-            control.TemplateControl = Me
-            ' As with the bag number label, the skin is applied first so later settings take
-            ' precedence over it.
-            control.ApplyStyleSheetSkin(Me)
-            control.ID = "LBLexpiryDate"
-            AddHandler control.DataBinding, AddressOf __DataBinding__control32
-            result = control
-            Return result
-        End Function
-
-        Public Sub __DataBinding__control32(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As Label = CType(sender, Label)
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As Label = control
-            Dim dataItem As Object = item.DataItem
-            ' If ExpiryDate holds a date value, the text follows the current culture's date and
-            ' time patterns, including the time of day. The order of day and month therefore
-            ' changes with the culture.
-            target.Text = Convert.ToString(dataItem("ExpiryDate"), CultureInfo.CurrentCulture)
-        End Sub
-
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control33() As HtmlInputHidden
-            Dim result As HtmlInputHidden
-            Dim control As New HtmlInputHidden()
-            control.TemplateControl = Me
-            CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
-            control.ID = "hidExpiryDate"
-            AddHandler control.DataBinding, AddressOf __DataBinding__control33
-            result = control
-            Return result
-        End Function
-
-        Public Sub __DataBinding__control33(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
-            ' The hidden copy carries the same culture-formatted text as the label above. Reading
-            ' it back as a date needs the culture the page was rendered with.
-            target.Value = Convert.ToString(dataItem("ExpiryDate"), CultureInfo.CurrentCulture)
-        End Sub
-
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control34() As HtmlInputHidden
-            Dim result As HtmlInputHidden
-            Dim control As New HtmlInputHidden()
-            control.TemplateControl = Me
-            CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
-            control.ID = "hidExpiryPeriodDays"
-            AddHandler control.DataBinding, AddressOf __DataBinding__control34
-            result = control
-            Return result
-        End Function
-
-        Public Sub __DataBinding__control34(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
-            ' ExpiryPeriodDays has no visible cell in the row. It travels only in this hidden
-            ' field, so removing the field loses the value on postback.
-            target.Value = Convert.ToString(dataItem("ExpiryPeriodDays"), CultureInfo.CurrentCulture)
-        End Sub
-
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control35() As DataBoundLiteralControl
-            Dim result As DataBoundLiteralControl
-            Dim control As New DataBoundLiteralControl(2, 1)
-            control.TemplateControl = Me
-            control.SetStaticString(0, vbCrLf & "                                                        </td>" & vbCrLf & "                                                        <td style=""width: 8%;"" align=""left"">" & vbCrLf & "                                                            ")
-            control.SetStaticString(1, vbCrLf & "                                                            ")
-            AddHandler control.DataBinding, AddressOf __DataBind__control35
-            result = control
-            Return result
-        End Function
-
-        Public Sub __DataBind__control35(ByVal sender As Object, ByVal e As EventArgs)
-            Dim item As RepeaterItem
-            Dim control As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-            item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As DataBoundLiteralControl = control
-            Dim index As Integer = 0
-            Dim dataItem As Object = item.DataItem
-            ' SegmentNo is shown in the last cell only. Nothing here copies it into a hidden
-            ' field, so it does not return in the form post through this row.
-            target.SetDataBoundString(index, Convert.ToString(dataItem("SegmentNo"), CultureInfo.CurrentCulture))
-        End Sub
-
-    End Class
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Public Overrides Sub ProcessRequest(ByVal context As HttpContext)
+        MyBase.ProcessRequest(context)
+    End Sub
+End Class
 End Namespace
