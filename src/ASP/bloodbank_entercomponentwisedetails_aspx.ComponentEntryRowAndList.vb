@@ -8,7 +8,6 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control103() As TextBox
-        Dim result As TextBox
         Dim ctl As TextBox = New TextBox()
         ctl.TemplateControl = Me
         ctl.ApplyStyleSheetSkin(Me)
@@ -23,35 +22,29 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         CType(ctl, IAttributeAccessor).SetAttribute("Style", "text-align: left; padding-right: 2px; margin-left: 5px;")
         CType(ctl, IAttributeAccessor).SetAttribute("size", "11")
         CType(ctl, IAttributeAccessor).SetAttribute("onkeypress", "return ValidAlphabet(event);")
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control104() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctl As HtmlInputHidden = New HtmlInputHidden()
         ctl.TemplateControl = Me
         CType(ctl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctl.ID = "txtTypeNameactiveList"
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control105() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctl As HtmlInputHidden = New HtmlInputHidden()
         ctl.TemplateControl = Me
         CType(ctl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctl.ID = "txtTypeNamehideList"
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control106() As TextBox
-        Dim result As TextBox
         Dim ctl As TextBox = New TextBox()
         ctl.TemplateControl = Me
         ctl.ApplyStyleSheetSkin(Me)
@@ -66,24 +59,20 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctl.MaxLength = 20
         CType(ctl, IAttributeAccessor).SetAttribute("size", "12")
         CType(ctl, IAttributeAccessor).SetAttribute("onkeypress", "return NumbersOnly(event);")
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control107() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctl As HtmlInputHidden = New HtmlInputHidden()
         ctl.TemplateControl = Me
         CType(ctl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctl.ID = "txtUnformattedBagNohideList"
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control108() As TextBox
-        Dim result As TextBox
         Dim ctl As TextBox = New TextBox()
         ctl.TemplateControl = Me
         ctl.ApplyStyleSheetSkin(Me)
@@ -97,13 +86,11 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctl.MaxLength = 10
         CType(ctl, IAttributeAccessor).SetAttribute("size", "11")
         CType(ctl, IAttributeAccessor).SetAttribute("onkeypress", "return NumbersOnly(event);")
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control109() As TextBox
-        Dim result As TextBox
         Dim ctl As TextBox = New TextBox()
         ctl.TemplateControl = Me
         ctl.ApplyStyleSheetSkin(Me)
@@ -118,13 +105,11 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctl.MaxLength = 10
         CType(ctl, IAttributeAccessor).SetAttribute("size", "5")
         CType(ctl, IAttributeAccessor).SetAttribute("onkeypress", "return NumbersOnly(event);")
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control110() As TextBox
-        Dim result As TextBox
         Dim ctl As TextBox = New TextBox()
         ctl.TemplateControl = Me
         ctl.ApplyStyleSheetSkin(Me)
@@ -140,13 +125,11 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctl.MaxLength = 10
         CType(ctl, IAttributeAccessor).SetAttribute("size", "10")
         CType(ctl, IAttributeAccessor).SetAttribute("onkeypress", "return NumbersOnly(event);")
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control111() As TextBox
-        Dim result As TextBox
         Dim ctl As TextBox = New TextBox()
         ctl.TemplateControl = Me
         ctl.ApplyStyleSheetSkin(Me)
@@ -159,24 +142,20 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         CType(ctl, IAttributeAccessor).SetAttribute("AutoComplete", "Off")
         ctl.MaxLength = 50
         CType(ctl, IAttributeAccessor).SetAttribute("size", "12")
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control112() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctl As HtmlInputHidden = New HtmlInputHidden()
         ctl.TemplateControl = Me
         CType(ctl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctl.ID = "hidSegmentNo"
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control113() As TextBox
-        Dim result As TextBox
         Dim ctl As TextBox = New TextBox()
         ctl.TemplateControl = Me
         ctl.ApplyStyleSheetSkin(Me)
@@ -189,24 +168,20 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         CType(ctl, IAttributeAccessor).SetAttribute("AutoComplete", "Off")
         ctl.MaxLength = 4
         CType(ctl, IAttributeAccessor).SetAttribute("size", "12")
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control114() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctl As HtmlInputHidden = New HtmlInputHidden()
         ctl.TemplateControl = Me
         CType(ctl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctl.ID = "hidComponentRack"
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control115() As TextBox
-        Dim result As TextBox
         Dim ctl As TextBox = New TextBox()
         ctl.TemplateControl = Me
         ctl.ApplyStyleSheetSkin(Me)
@@ -220,13 +195,11 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctl.TextMode = TextBoxMode.MultiLine
         ctl.MaxLength = 150
         CType(ctl, IAttributeAccessor).SetAttribute("onkeyDown", "checkTextAreaMaxLength(this,event,150)")
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control116() As ImageButton
-        Dim result As ImageButton
         Dim ctl As ImageButton = New ImageButton()
         ctl.TemplateControl = Me
         ctl.ApplyStyleSheetSkin(Me)
@@ -237,24 +210,20 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctl.CssClass = "NewButton"
         ctl.ID = "imgAdd"
         ctl.ToolTip = "Add Item"
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control117() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctl As HtmlInputHidden = New HtmlInputHidden()
         ctl.TemplateControl = Me
         CType(ctl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctl.ID = "hidFootItemSlno"
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control118() As ImageButton
-        Dim result As ImageButton
         Dim ctl As ImageButton = New ImageButton()
         ctl.TemplateControl = Me
         ctl.ApplyStyleSheetSkin(Me)
@@ -265,8 +234,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         CType(ctl, IAttributeAccessor).SetAttribute("Style", "padding: 0px; cursor: pointer;")
         ctl.ToolTip = "Clear"
         ctl.CommandName = "ClearRow"
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
@@ -350,7 +318,6 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
     <DebuggerNonUserCode()>
     Private Function __BuildControlrptItemSelection() As Repeater
-        Dim result As Repeater
         Dim ctl As Repeater = New Repeater()
         rptItemSelection = ctl
         ctl.TemplateControl = Me
@@ -358,8 +325,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctl.ItemTemplate = New CompiledTemplateBuilder(AddressOf __BuildControl__control16)
         ctl.FooterTemplate = New CompiledTemplateBuilder(AddressOf __BuildControl__control98)
         ctl.ID = "rptItemSelection"
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
@@ -387,18 +353,15 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
     <DebuggerNonUserCode()>
     Private Function __BuildControlupdPanel1() As UpdatePanel
-        Dim result As UpdatePanel
         Dim ctl As UpdatePanel = New UpdatePanel()
         updPanel1 = ctl
         ctl.ContentTemplate = New CompiledTemplateBuilder(AddressOf __BuildControl__control12)
         ctl.ID = "updPanel1"
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControldivRepeater() As HtmlGenericControl
-        Dim result As HtmlGenericControl
         Dim ctl As HtmlGenericControl = New HtmlGenericControl("div")
         divRepeater = ctl
         ctl.TemplateControl = Me
@@ -414,13 +377,11 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         innerPanel = __BuildControlupdPanel1()
         parser.AddParsedSubObject(innerPanel)
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            "))
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControlbtnUpdateExpiryDate() As HtmlInputButton
-        Dim result As HtmlInputButton
         Dim ctl As HtmlInputButton = New HtmlInputButton()
         btnUpdateExpiryDate = ctl
         ctl.TemplateControl = Me
@@ -429,49 +390,41 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         CType(ctl, IAttributeAccessor).SetAttribute("class", "NewButton")
         ctl.Value = "Close"
         CType(ctl, IAttributeAccessor).SetAttribute("style", "height: 35px; width: 90px; visibility: hidden;")
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControlhidEditval() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctl As HtmlInputHidden = New HtmlInputHidden()
         hidEditval = ctl
         ctl.TemplateControl = Me
         ctl.ID = "hidEditval"
         CType(ctl, IAttributeAccessor).SetAttribute("type", "hidden")
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControlhidTotalBloodUtrilized() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctl As HtmlInputHidden = New HtmlInputHidden()
         hidTotalBloodUtrilized = ctl
         ctl.TemplateControl = Me
         ctl.ID = "hidTotalBloodUtrilized"
         CType(ctl, IAttributeAccessor).SetAttribute("type", "hidden")
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControlhdnBagGenType() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctl As HtmlInputHidden = New HtmlInputHidden()
         hdnBagGenType = ctl
         ctl.TemplateControl = Me
         CType(ctl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctl.ID = "hdnBagGenType"
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControlbtnbarCode() As HtmlInputButton
-        Dim result As HtmlInputButton
         Dim ctl As HtmlInputButton = New HtmlInputButton()
         btnbarCode = ctl
         ctl.TemplateControl = Me
@@ -483,13 +436,11 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         CType(ctl, IAttributeAccessor).SetAttribute("style", "padding: 5px; height: 30px;" & vbCrLf & "                                min-width: 100px; display: none;")
         CType(ctl, IAttributeAccessor).SetAttribute("tabindex", "5")
         CType(ctl, IAttributeAccessor).SetAttribute("accesskey", "B")
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControlbtnRegistration() As HtmlInputButton
-        Dim result As HtmlInputButton
         Dim ctl As HtmlInputButton = New HtmlInputButton()
         btnRegistration = ctl
         ctl.TemplateControl = Me
@@ -500,8 +451,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctl.Value = "Save [Alt+S]"
         CType(ctl, IAttributeAccessor).SetAttribute("class", "NewButton")
         CType(ctl, IAttributeAccessor).SetAttribute("style", "height: 35px; width: 90px;")
-        result = ctl
-        Return result
+        Return ctl
     End Function
 
 End Class

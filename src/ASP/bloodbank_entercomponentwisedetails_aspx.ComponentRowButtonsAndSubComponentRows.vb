@@ -11,127 +11,108 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control36() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As HtmlInputHidden = New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hidSegmentNo"
         AddHandler ctrl.DataBinding, AddressOf __DataBinding__control36
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBinding__control36(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As HtmlInputHidden = CType(sender, HtmlInputHidden)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As HtmlInputHidden = ctrl
-        target.Value = Convert.ToString(container.DataItem("SegmentNo"), CultureInfo.CurrentCulture)
+        ctrl.Value = Convert.ToString(container.DataItem("SegmentNo"), CultureInfo.CurrentCulture)
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control37() As DataBoundLiteralControl
-        Dim result As DataBoundLiteralControl
         Dim ctrl As DataBoundLiteralControl = New DataBoundLiteralControl(2, 1)
         ctrl.TemplateControl = Me
         ctrl.SetStaticString(0, ControlChars.CrLf & "                                                        </td>" & ControlChars.CrLf & "                                                        <td style=""width: 8%;"" align=""left"">" & ControlChars.CrLf & "                                                            ")
         ctrl.SetStaticString(1, ControlChars.CrLf & "                                                            ")
         AddHandler ctrl.DataBinding, AddressOf __DataBind__control37
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBind__control37(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As DataBoundLiteralControl = ctrl
-        target.SetDataBoundString(0, Convert.ToString(container.DataItem("RackName"), CultureInfo.CurrentCulture))
+        ctrl.SetDataBoundString(0, Convert.ToString(container.DataItem("RackName"), CultureInfo.CurrentCulture))
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control38() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As HtmlInputHidden = New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hidRackName"
         AddHandler ctrl.DataBinding, AddressOf __DataBinding__control38
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBinding__control38(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As HtmlInputHidden = CType(sender, HtmlInputHidden)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As HtmlInputHidden = ctrl
-        target.Value = Convert.ToString(container.DataItem("RackName"), CultureInfo.CurrentCulture)
+        ctrl.Value = Convert.ToString(container.DataItem("RackName"), CultureInfo.CurrentCulture)
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control39() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As HtmlInputHidden = New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hidRackCode"
         AddHandler ctrl.DataBinding, AddressOf __DataBinding__control39
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBinding__control39(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As HtmlInputHidden = CType(sender, HtmlInputHidden)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As HtmlInputHidden = ctrl
-        target.Value = Convert.ToString(container.DataItem("RackCode"), CultureInfo.CurrentCulture)
+        ctrl.Value = Convert.ToString(container.DataItem("RackCode"), CultureInfo.CurrentCulture)
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control40() As DataBoundLiteralControl
-        Dim result As DataBoundLiteralControl
         Dim ctrl As DataBoundLiteralControl = New DataBoundLiteralControl(2, 1)
         ctrl.TemplateControl = Me
         ctrl.SetStaticString(0, ControlChars.CrLf & "                                                        </td>" & ControlChars.CrLf & "                                                        <td style=""width: 12%;"" align=""left"">" & ControlChars.CrLf & "                                                            ")
         ctrl.SetStaticString(1, ControlChars.CrLf & "                                                            ")
         AddHandler ctrl.DataBinding, AddressOf __DataBind__control40
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBind__control40(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As DataBoundLiteralControl = ctrl
-        target.SetDataBoundString(0, Convert.ToString(container.DataItem("Remarks"), CultureInfo.CurrentCulture))
+        ctrl.SetDataBoundString(0, Convert.ToString(container.DataItem("Remarks"), CultureInfo.CurrentCulture))
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control41() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As HtmlInputHidden = New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hidRemarks"
         AddHandler ctrl.DataBinding, AddressOf __DataBinding__control41
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBinding__control41(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As HtmlInputHidden = CType(sender, HtmlInputHidden)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As HtmlInputHidden = ctrl
-        target.Value = Convert.ToString(container.DataItem("Remarks"), CultureInfo.CurrentCulture)
+        ctrl.Value = Convert.ToString(container.DataItem("Remarks"), CultureInfo.CurrentCulture)
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control43() As ImageButton
-        Dim result As ImageButton
         Dim ctrl As ImageButton = New ImageButton()
         ctrl.ApplyStyleSheetSkin(Me)
         ctrl.ID = "imgSeperation"
@@ -139,13 +120,11 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctrl.CssClass = "NewButton clsCompAlter"
         ctrl.ImageUrl = "../Img/seperate.png"
         ctrl.ToolTip = "Component Alter"
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control42() As HtmlTableCell
-        Dim result As HtmlTableCell
         Dim ctrl As HtmlTableCell = New HtmlTableCell("td")
         ctrl.TemplateControl = Me
         ctrl.Width = "5px"
@@ -157,13 +136,11 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         button = __BuildControl__control43()
         parser.AddParsedSubObject(button)
         parser.AddParsedSubObject(New LiteralControl(ControlChars.CrLf & "                                                        "))
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control44() As ImageButton
-        Dim result As ImageButton
         Dim ctrl As ImageButton = New ImageButton()
         ctrl.TemplateControl = Me
         ctrl.ApplyStyleSheetSkin(Me)
@@ -174,21 +151,18 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctrl.ToolTip = "Edit Row"
         ctrl.CommandName = "EditRow"
         AddHandler ctrl.DataBinding, AddressOf __DataBinding__control44
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBinding__control44(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As ImageButton = CType(sender, ImageButton)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As ImageButton = ctrl
-        target.CommandArgument = Convert.ToString(container.DataItem("Slno"), CultureInfo.CurrentCulture)
+        ctrl.CommandArgument = Convert.ToString(container.DataItem("Slno"), CultureInfo.CurrentCulture)
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control45() As ImageButton
-        Dim result As ImageButton
         Dim ctrl As ImageButton = New ImageButton()
         ctrl.TemplateControl = Me
         ctrl.ApplyStyleSheetSkin(Me)
@@ -199,29 +173,25 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctrl.ToolTip = "Delete Row"
         ctrl.CommandName = "DeleteRow"
         AddHandler ctrl.DataBinding, AddressOf __DataBinding__control45
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBinding__control45(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As ImageButton = CType(sender, ImageButton)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As ImageButton = ctrl
-        target.CommandArgument = Convert.ToString(container.DataItem("Slno"), CultureInfo.CurrentCulture)
+        ctrl.CommandArgument = Convert.ToString(container.DataItem("Slno"), CultureInfo.CurrentCulture)
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control48() As Label
-        Dim result As Label
         Dim ctrl As Label = New Label()
         ctrl.TemplateControl = Me
         ctrl.ApplyStyleSheetSkin(Me)
         CType(ctrl, IAttributeAccessor).SetAttribute("Style", "background-color: transparent; color: #898A8B;")
         ctrl.ID = "LBLbagno"
         ctrl.Text = ""
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -236,222 +206,189 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control50() As DataBoundLiteralControl
-        Dim result As DataBoundLiteralControl
         Dim ctrl As DataBoundLiteralControl = New DataBoundLiteralControl(2, 1)
         ctrl.TemplateControl = Me
         ctrl.SetStaticString(0, ControlChars.CrLf & "                                                                        <tr style='cursor: auto;'>" & ControlChars.CrLf & "                                                                            <td width=""2%"">" & ControlChars.CrLf & "                                                                                ")
         ctrl.SetStaticString(1, ControlChars.CrLf & "                                                                                ")
         AddHandler ctrl.DataBinding, AddressOf __DataBind__control50
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBind__control50(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As DataBoundLiteralControl = ctrl
-        target.SetDataBoundString(0, Convert.ToString(container.DataItem("SLno"), CultureInfo.CurrentCulture))
+        ctrl.SetDataBoundString(0, Convert.ToString(container.DataItem("SLno"), CultureInfo.CurrentCulture))
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control51() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As HtmlInputHidden = New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hidSLno"
         AddHandler ctrl.DataBinding, AddressOf __DataBinding__control51
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBinding__control51(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As HtmlInputHidden = CType(sender, HtmlInputHidden)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As HtmlInputHidden = ctrl
-        target.Value = Convert.ToString(container.DataItem("SLno"), CultureInfo.CurrentCulture)
+        ctrl.Value = Convert.ToString(container.DataItem("SLno"), CultureInfo.CurrentCulture)
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control52() As DataBoundLiteralControl
-        Dim result As DataBoundLiteralControl
         Dim ctrl As DataBoundLiteralControl = New DataBoundLiteralControl(2, 1)
         ctrl.TemplateControl = Me
         ctrl.SetStaticString(0, ControlChars.CrLf & "                                                                            </td>" & ControlChars.CrLf & "                                                                            <td style=""width: 10%;"" align=""left"">" & ControlChars.CrLf & "                                                                                ")
         ctrl.SetStaticString(1, ControlChars.CrLf & "                                                                                ")
         AddHandler ctrl.DataBinding, AddressOf __DataBind__control52
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBind__control52(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As DataBoundLiteralControl = ctrl
-        target.SetDataBoundString(0, Convert.ToString(container.DataItem("ComponentName"), CultureInfo.CurrentCulture))
+        ctrl.SetDataBoundString(0, Convert.ToString(container.DataItem("ComponentName"), CultureInfo.CurrentCulture))
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control53() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As HtmlInputHidden = New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hidComponentName"
         AddHandler ctrl.DataBinding, AddressOf __DataBinding__control53
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBinding__control53(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As HtmlInputHidden = CType(sender, HtmlInputHidden)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As HtmlInputHidden = ctrl
-        target.Value = Convert.ToString(container.DataItem("ComponentName"), CultureInfo.CurrentCulture)
+        ctrl.Value = Convert.ToString(container.DataItem("ComponentName"), CultureInfo.CurrentCulture)
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control54() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As HtmlInputHidden = New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hidComponentCode"
         AddHandler ctrl.DataBinding, AddressOf __DataBinding__control54
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBinding__control54(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As HtmlInputHidden = CType(sender, HtmlInputHidden)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As HtmlInputHidden = ctrl
-        target.Value = Convert.ToString(container.DataItem("ComponentCode"), CultureInfo.CurrentCulture)
+        ctrl.Value = Convert.ToString(container.DataItem("ComponentCode"), CultureInfo.CurrentCulture)
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control55() As DataBoundLiteralControl
-        Dim result As DataBoundLiteralControl
         Dim ctrl As DataBoundLiteralControl = New DataBoundLiteralControl(2, 1)
         ctrl.TemplateControl = Me
         ctrl.SetStaticString(0, ControlChars.CrLf & "                                                                            </td>" & ControlChars.CrLf & "                                                                            <td style=""width: 10%;"" align=""left"">" & ControlChars.CrLf & "                                                                                ")
         ctrl.SetStaticString(1, ControlChars.CrLf & "                                                                                ")
         AddHandler ctrl.DataBinding, AddressOf __DataBind__control55
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBind__control55(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As DataBoundLiteralControl = ctrl
-        target.SetDataBoundString(0, Convert.ToString(container.DataItem("TypeName"), CultureInfo.CurrentCulture))
+        ctrl.SetDataBoundString(0, Convert.ToString(container.DataItem("TypeName"), CultureInfo.CurrentCulture))
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control56() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As HtmlInputHidden = New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hidTypeName"
         AddHandler ctrl.DataBinding, AddressOf __DataBinding__control56
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBinding__control56(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As HtmlInputHidden = CType(sender, HtmlInputHidden)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As HtmlInputHidden = ctrl
-        target.Value = Convert.ToString(container.DataItem("TypeName"), CultureInfo.CurrentCulture)
+        ctrl.Value = Convert.ToString(container.DataItem("TypeName"), CultureInfo.CurrentCulture)
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control57() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As HtmlInputHidden = New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hidTypeCode"
         AddHandler ctrl.DataBinding, AddressOf __DataBinding__control57
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBinding__control57(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As HtmlInputHidden = CType(sender, HtmlInputHidden)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As HtmlInputHidden = ctrl
-        target.Value = Convert.ToString(container.DataItem("TypeCode"), CultureInfo.CurrentCulture)
+        ctrl.Value = Convert.ToString(container.DataItem("TypeCode"), CultureInfo.CurrentCulture)
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control58() As DataBoundLiteralControl
-        Dim result As DataBoundLiteralControl
         Dim ctrl As DataBoundLiteralControl = New DataBoundLiteralControl(2, 1)
         ctrl.TemplateControl = Me
         ctrl.SetStaticString(0, ControlChars.CrLf & "                                                                            </td>" & ControlChars.CrLf & "                                                                            <td style=""width: 12%;"" align=""left"">" & ControlChars.CrLf & "                                                                                ")
         ctrl.SetStaticString(1, ControlChars.CrLf & "                                                                                ")
         AddHandler ctrl.DataBinding, AddressOf __DataBind__control58
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBind__control58(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As DataBoundLiteralControl = ctrl
-        target.SetDataBoundString(0, Convert.ToString(container.DataItem("BagNo"), CultureInfo.CurrentCulture))
+        ctrl.SetDataBoundString(0, Convert.ToString(container.DataItem("BagNo"), CultureInfo.CurrentCulture))
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control59() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As HtmlInputHidden = New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hidBagNo"
         AddHandler ctrl.DataBinding, AddressOf __DataBinding__control59
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBinding__control59(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As HtmlInputHidden = CType(sender, HtmlInputHidden)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As HtmlInputHidden = ctrl
-        target.Value = Convert.ToString(container.DataItem("BagNo"), CultureInfo.CurrentCulture)
+        ctrl.Value = Convert.ToString(container.DataItem("BagNo"), CultureInfo.CurrentCulture)
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control60() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As HtmlInputHidden = New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hidUnformattedBagNo"
         AddHandler ctrl.DataBinding, AddressOf __DataBinding__control60
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     Public Sub __DataBinding__control60(ByVal sender As Object, ByVal e As EventArgs)
         Dim container As RepeaterItem
         Dim ctrl As HtmlInputHidden = CType(sender, HtmlInputHidden)
         container = CType(ctrl.BindingContainer, RepeaterItem)
-        Dim target As HtmlInputHidden = ctrl
-        target.Value = Convert.ToString(container.DataItem("UnformattedBagNo"), CultureInfo.CurrentCulture)
+        ctrl.Value = Convert.ToString(container.DataItem("UnformattedBagNo"), CultureInfo.CurrentCulture)
     End Sub
 
 End Class

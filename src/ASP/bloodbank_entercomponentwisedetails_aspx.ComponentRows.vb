@@ -13,7 +13,6 @@ Namespace ASP
         ''' </summary>
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControlhdnrow() As HtmlInputHidden
-            Dim result As HtmlInputHidden
             Dim control As New HtmlInputHidden()
             ' hdnrow is the only control here assigned to a page field. The controls built for the
             ' repeater template are created once per item, so they are reached through each
@@ -22,13 +21,11 @@ Namespace ASP
             control.TemplateControl = Me
             CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
             control.ID = "hdnrow"
-            result = control
-            Return result
+            Return control
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control14() As Label
-            Dim result As Label
             Dim control As New Label()
             control.TemplateControl = Me
             ' The stylesheet skin is applied before the ID, style and text are set. This keeps the
@@ -39,13 +36,11 @@ Namespace ASP
             ' The label renders as an empty span until Text is assigned. Nothing in its binding
             ' fills it.
             control.Text = ""
-            result = control
-            Return result
+            Return control
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control15() As HtmlTableCell
-            Dim result As HtmlTableCell
             Dim control As New HtmlTableCell("th")
             control.TemplateControl = Me
             CType(control, IAttributeAccessor).SetAttribute("style", "width: 5px;")
@@ -55,8 +50,7 @@ Namespace ASP
             ' The non-breaking space gives the 5px separator header cell content, so it is not an
             ' empty cell.
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                                                    &nbsp;" & vbCrLf & "                                                                "))
-            result = control
-            Return result
+            Return control
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
@@ -80,7 +74,6 @@ Namespace ASP
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control17() As DataBoundLiteralControl
-            Dim result As DataBoundLiteralControl
             ' The control holds two static strings and one bound slot. It renders static 0, then
             ' bound 0, then static 1, so the serial number lands inside the cell opened by static
             ' 0.
@@ -95,8 +88,7 @@ Namespace ASP
             ' The handler is attached per instance. Each repeater item gets its own literal, and
             ' the handler fills it once per bind of that item.
             AddHandler control.DataBinding, AddressOf __DataBind__control17
-            result = control
-            Return result
+            Return control
         End Function
 
         ''' <summary>
@@ -110,19 +102,15 @@ Namespace ASP
             ' only on DataBind. On a postback without rebinding, the literal restores its text
             ' from view state, and the hidden fields take their posted values instead.
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As DataBoundLiteralControl = control
-            Dim index As Integer = 0
-            Dim dataItem As Object = item.DataItem
             ' Convert.ToString turns a null or DBNull column into an empty string, so a row
             ' without a serial number shows an empty cell instead of failing. The column is looked
             ' up by name at run time on an Object, so a misspelt name is caught only when a row is
             ' bound.
-            target.SetDataBoundString(index, Convert.ToString(dataItem("SLno"), CultureInfo.CurrentCulture))
+            control.SetDataBoundString(0, Convert.ToString(item.DataItem("SLno"), CultureInfo.CurrentCulture))
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control18() As HtmlInputHidden
-            Dim result As HtmlInputHidden
             Dim control As New HtmlInputHidden()
             control.TemplateControl = Me
             CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
@@ -131,321 +119,260 @@ Namespace ASP
             ' item.
             control.ID = "hidSLno"
             AddHandler control.DataBinding, AddressOf __DataBinding__control18
-            result = control
-            Return result
+            Return control
         End Function
 
         Public Sub __DataBinding__control18(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
             ' The hidden field copies the same SLno column as the visible literal so the value
             ' returns in the form post. Both must read the same column, or the posted value and
             ' the shown value drift apart.
-            target.Value = Convert.ToString(dataItem("SLno"), CultureInfo.CurrentCulture)
+            control.Value = Convert.ToString(item.DataItem("SLno"), CultureInfo.CurrentCulture)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control19() As DataBoundLiteralControl
-            Dim result As DataBoundLiteralControl
             Dim control As New DataBoundLiteralControl(2, 1)
             control.TemplateControl = Me
             control.SetStaticString(0, vbCrLf & "                                                        </td>" & vbCrLf & "                                                        <td style=""width: 10%;"" align=""left"">" & vbCrLf & "                                                            ")
             control.SetStaticString(1, vbCrLf & "                                                            ")
             AddHandler control.DataBinding, AddressOf __DataBind__control19
-            result = control
-            Return result
+            Return control
         End Function
 
         Public Sub __DataBind__control19(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim control As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As DataBoundLiteralControl = control
-            Dim index As Integer = 0
-            Dim dataItem As Object = item.DataItem
             ' ComponentName fills the second cell and is copied into hidComponentName below. The
             ' display and the hidden copy must read the same column.
-            target.SetDataBoundString(index, Convert.ToString(dataItem("ComponentName"), CultureInfo.CurrentCulture))
+            control.SetDataBoundString(0, Convert.ToString(item.DataItem("ComponentName"), CultureInfo.CurrentCulture))
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control20() As HtmlInputHidden
-            Dim result As HtmlInputHidden
             Dim control As New HtmlInputHidden()
             control.TemplateControl = Me
             CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
             control.ID = "hidComponentName"
             AddHandler control.DataBinding, AddressOf __DataBinding__control20
-            result = control
-            Return result
+            Return control
         End Function
 
         Public Sub __DataBinding__control20(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
-            target.Value = Convert.ToString(dataItem("ComponentName"), CultureInfo.CurrentCulture)
+            control.Value = Convert.ToString(item.DataItem("ComponentName"), CultureInfo.CurrentCulture)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control21() As HtmlInputHidden
-            Dim result As HtmlInputHidden
             Dim control As New HtmlInputHidden()
             control.TemplateControl = Me
             CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
             control.ID = "hidComponentCode"
             AddHandler control.DataBinding, AddressOf __DataBinding__control21
-            result = control
-            Return result
+            Return control
         End Function
 
         Public Sub __DataBinding__control21(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
             ' ComponentCode is not displayed; the cell shows ComponentName instead. The code
             ' reaches the post only through this field.
-            target.Value = Convert.ToString(dataItem("ComponentCode"), CultureInfo.CurrentCulture)
+            control.Value = Convert.ToString(item.DataItem("ComponentCode"), CultureInfo.CurrentCulture)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control22() As DataBoundLiteralControl
-            Dim result As DataBoundLiteralControl
             Dim control As New DataBoundLiteralControl(2, 1)
             control.TemplateControl = Me
             control.SetStaticString(0, vbCrLf & "                                                        </td>" & vbCrLf & "                                                        <td style=""width: 10%;"" align=""left"">" & vbCrLf & "                                                            ")
             control.SetStaticString(1, vbCrLf & "                                                            ")
             AddHandler control.DataBinding, AddressOf __DataBind__control22
-            result = control
-            Return result
+            Return control
         End Function
 
         Public Sub __DataBind__control22(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim control As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As DataBoundLiteralControl = control
-            Dim index As Integer = 0
-            Dim dataItem As Object = item.DataItem
             ' TypeName fills the third cell and is copied into hidTypeName below, under the same
             ' pairing rule.
-            target.SetDataBoundString(index, Convert.ToString(dataItem("TypeName"), CultureInfo.CurrentCulture))
+            control.SetDataBoundString(0, Convert.ToString(item.DataItem("TypeName"), CultureInfo.CurrentCulture))
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control23() As HtmlInputHidden
-            Dim result As HtmlInputHidden
             Dim control As New HtmlInputHidden()
             control.TemplateControl = Me
             CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
             control.ID = "hidTypeName"
             AddHandler control.DataBinding, AddressOf __DataBinding__control23
-            result = control
-            Return result
+            Return control
         End Function
 
         Public Sub __DataBinding__control23(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
-            target.Value = Convert.ToString(dataItem("TypeName"), CultureInfo.CurrentCulture)
+            control.Value = Convert.ToString(item.DataItem("TypeName"), CultureInfo.CurrentCulture)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control24() As HtmlInputHidden
-            Dim result As HtmlInputHidden
             Dim control As New HtmlInputHidden()
             control.TemplateControl = Me
             CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
             control.ID = "hidTypeCode"
             AddHandler control.DataBinding, AddressOf __DataBinding__control24
-            result = control
-            Return result
+            Return control
         End Function
 
         Public Sub __DataBinding__control24(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
             ' TypeCode is not displayed; the cell shows TypeName instead. The code reaches the
             ' post only through this field.
-            target.Value = Convert.ToString(dataItem("TypeCode"), CultureInfo.CurrentCulture)
+            control.Value = Convert.ToString(item.DataItem("TypeCode"), CultureInfo.CurrentCulture)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control25() As DataBoundLiteralControl
-            Dim result As DataBoundLiteralControl
             Dim control As New DataBoundLiteralControl(2, 1)
             control.TemplateControl = Me
             control.SetStaticString(0, vbCrLf & "                                                        </td>" & vbCrLf & "                                                        <td style=""width: 12%;"" align=""left"">" & vbCrLf & "                                                            ")
             control.SetStaticString(1, vbCrLf & "                                                            ")
             AddHandler control.DataBinding, AddressOf __DataBind__control25
-            result = control
-            Return result
+            Return control
         End Function
 
         Public Sub __DataBind__control25(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim control As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As DataBoundLiteralControl = control
-            Dim index As Integer = 0
-            Dim dataItem As Object = item.DataItem
             ' BagNo fills the bag number cell and is copied into hidBagNo below. The unformatted
             ' value is kept separately.
-            target.SetDataBoundString(index, Convert.ToString(dataItem("BagNo"), CultureInfo.CurrentCulture))
+            control.SetDataBoundString(0, Convert.ToString(item.DataItem("BagNo"), CultureInfo.CurrentCulture))
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control26() As HtmlInputHidden
-            Dim result As HtmlInputHidden
             Dim control As New HtmlInputHidden()
             control.TemplateControl = Me
             CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
             control.ID = "hidBagNo"
             AddHandler control.DataBinding, AddressOf __DataBinding__control26
-            result = control
-            Return result
+            Return control
         End Function
 
         Public Sub __DataBinding__control26(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
-            target.Value = Convert.ToString(dataItem("BagNo"), CultureInfo.CurrentCulture)
+            control.Value = Convert.ToString(item.DataItem("BagNo"), CultureInfo.CurrentCulture)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control27() As HtmlInputHidden
-            Dim result As HtmlInputHidden
             Dim control As New HtmlInputHidden()
             control.TemplateControl = Me
             CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
             control.ID = "hidUnformattedBagNo"
             AddHandler control.DataBinding, AddressOf __DataBinding__control27
-            result = control
-            Return result
+            Return control
         End Function
 
         Public Sub __DataBinding__control27(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
             ' This field reads UnformattedBagNo, a separate column from the BagNo shown in the
             ' cell and kept in hidBagNo. The two columns are not interchangeable when the posted
             ' row is read.
-            target.Value = Convert.ToString(dataItem("UnformattedBagNo"), CultureInfo.CurrentCulture)
+            control.Value = Convert.ToString(item.DataItem("UnformattedBagNo"), CultureInfo.CurrentCulture)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control28() As DataBoundLiteralControl
-            Dim result As DataBoundLiteralControl
             Dim control As New DataBoundLiteralControl(2, 1)
             control.TemplateControl = Me
             control.SetStaticString(0, vbCrLf & "                                                        </td>" & vbCrLf & "                                                        <td style=""width: 10%;"" align=""right"">" & vbCrLf & "                                                            ")
             control.SetStaticString(1, vbCrLf & "                                                            ")
             AddHandler control.DataBinding, AddressOf __DataBind__control28
-            result = control
-            Return result
+            Return control
         End Function
 
         Public Sub __DataBind__control28(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim control As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As DataBoundLiteralControl = control
-            Dim index As Integer = 0
-            Dim dataItem As Object = item.DataItem
-            target.SetDataBoundString(index, Convert.ToString(dataItem("BloodVolume"), CultureInfo.CurrentCulture))
+            control.SetDataBoundString(0, Convert.ToString(item.DataItem("BloodVolume"), CultureInfo.CurrentCulture))
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control29() As HtmlInputHidden
-            Dim result As HtmlInputHidden
             Dim control As New HtmlInputHidden()
             control.TemplateControl = Me
             CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
             control.ID = "hidComponentBloodVolume"
             AddHandler control.DataBinding, AddressOf __DataBinding__control29
-            result = control
-            Return result
+            Return control
         End Function
 
         Public Sub __DataBinding__control29(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
             ' BloodVolume is formatted with the current culture. A volume such as 12.5 therefore
             ' posts back as "12,5" under a culture that uses a comma as the decimal separator, so
             ' code reading this field must parse it with that same culture.
-            target.Value = Convert.ToString(dataItem("BloodVolume"), CultureInfo.CurrentCulture)
+            control.Value = Convert.ToString(item.DataItem("BloodVolume"), CultureInfo.CurrentCulture)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control30() As DataBoundLiteralControl
-            Dim result As DataBoundLiteralControl
             Dim control As New DataBoundLiteralControl(2, 1)
             control.TemplateControl = Me
             control.SetStaticString(0, vbCrLf & "                                                        </td>" & vbCrLf & "                                                        <td style=""width: 12%;"" align=""right"">" & vbCrLf & "                                                            ")
             control.SetStaticString(1, vbCrLf & "                                                            ")
             AddHandler control.DataBinding, AddressOf __DataBind__control30
-            result = control
-            Return result
+            Return control
         End Function
 
         Public Sub __DataBind__control30(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim control As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As DataBoundLiteralControl = control
-            Dim index As Integer = 0
-            Dim dataItem As Object = item.DataItem
-            target.SetDataBoundString(index, Convert.ToString(dataItem("BloodPer"), CultureInfo.CurrentCulture))
+            control.SetDataBoundString(0, Convert.ToString(item.DataItem("BloodPer"), CultureInfo.CurrentCulture))
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control31() As HtmlInputHidden
-            Dim result As HtmlInputHidden
             Dim control As New HtmlInputHidden()
             control.TemplateControl = Me
             CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
             control.ID = "HidBloodPer"
             AddHandler control.DataBinding, AddressOf __DataBinding__control31
-            result = control
-            Return result
+            Return control
         End Function
 
         Public Sub __DataBinding__control31(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
             ' BloodPer follows the same culture rule as the volume. A fractional share is written
             ' with the current culture's decimal separator and must be parsed back the same way.
-            target.Value = Convert.ToString(dataItem("BloodPer"), CultureInfo.CurrentCulture)
+            control.Value = Convert.ToString(item.DataItem("BloodPer"), CultureInfo.CurrentCulture)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control32() As Label
-            Dim result As Label
             Dim control As New Label()
             control.TemplateControl = Me
             ' As with the bag number label, the skin is applied first so later settings take
@@ -453,90 +380,74 @@ Namespace ASP
             control.ApplyStyleSheetSkin(Me)
             control.ID = "LBLexpiryDate"
             AddHandler control.DataBinding, AddressOf __DataBinding__control32
-            result = control
-            Return result
+            Return control
         End Function
 
         Public Sub __DataBinding__control32(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim control As Label = CType(sender, Label)
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As Label = control
-            Dim dataItem As Object = item.DataItem
             ' If ExpiryDate holds a date value, the text follows the current culture's date and
             ' time patterns, including the time of day. The order of day and month therefore
             ' changes with the culture.
-            target.Text = Convert.ToString(dataItem("ExpiryDate"), CultureInfo.CurrentCulture)
+            control.Text = Convert.ToString(item.DataItem("ExpiryDate"), CultureInfo.CurrentCulture)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control33() As HtmlInputHidden
-            Dim result As HtmlInputHidden
             Dim control As New HtmlInputHidden()
             control.TemplateControl = Me
             CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
             control.ID = "hidExpiryDate"
             AddHandler control.DataBinding, AddressOf __DataBinding__control33
-            result = control
-            Return result
+            Return control
         End Function
 
         Public Sub __DataBinding__control33(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
             ' The hidden copy carries the same culture-formatted text as the label above. Reading
             ' it back as a date needs the culture the page was rendered with.
-            target.Value = Convert.ToString(dataItem("ExpiryDate"), CultureInfo.CurrentCulture)
+            control.Value = Convert.ToString(item.DataItem("ExpiryDate"), CultureInfo.CurrentCulture)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control34() As HtmlInputHidden
-            Dim result As HtmlInputHidden
             Dim control As New HtmlInputHidden()
             control.TemplateControl = Me
             CType(control, IAttributeAccessor).SetAttribute("type", "hidden")
             control.ID = "hidExpiryPeriodDays"
             AddHandler control.DataBinding, AddressOf __DataBinding__control34
-            result = control
-            Return result
+            Return control
         End Function
 
         Public Sub __DataBinding__control34(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim control As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As HtmlInputHidden = control
-            Dim dataItem As Object = item.DataItem
             ' ExpiryPeriodDays has no visible cell in the row. It travels only in this hidden
             ' field, so removing the field loses the value on postback.
-            target.Value = Convert.ToString(dataItem("ExpiryPeriodDays"), CultureInfo.CurrentCulture)
+            control.Value = Convert.ToString(item.DataItem("ExpiryPeriodDays"), CultureInfo.CurrentCulture)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control35() As DataBoundLiteralControl
-            Dim result As DataBoundLiteralControl
             Dim control As New DataBoundLiteralControl(2, 1)
             control.TemplateControl = Me
             control.SetStaticString(0, vbCrLf & "                                                        </td>" & vbCrLf & "                                                        <td style=""width: 8%;"" align=""left"">" & vbCrLf & "                                                            ")
             control.SetStaticString(1, vbCrLf & "                                                            ")
             AddHandler control.DataBinding, AddressOf __DataBind__control35
-            result = control
-            Return result
+            Return control
         End Function
 
         Public Sub __DataBind__control35(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim control As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             item = CType(control.BindingContainer, RepeaterItem)
-            Dim target As DataBoundLiteralControl = control
-            Dim index As Integer = 0
-            Dim dataItem As Object = item.DataItem
             ' SegmentNo is shown in the last cell only. Nothing here copies it into a hidden
             ' field, so it does not return in the form post through this row.
-            target.SetDataBoundString(index, Convert.ToString(dataItem("SegmentNo"), CultureInfo.CurrentCulture))
+            control.SetDataBoundString(0, Convert.ToString(item.DataItem("SegmentNo"), CultureInfo.CurrentCulture))
         End Sub
 
     End Class

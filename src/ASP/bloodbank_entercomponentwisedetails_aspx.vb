@@ -13,7 +13,6 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
     ''' </summary>
     <System.Diagnostics.DebuggerNonUserCode()>
     Private Function __BuildControlbtnRegClear() As HtmlInputButton
-        Dim result As HtmlInputButton
         Dim ctrl As HtmlInputButton = New HtmlInputButton()
         ' The page field is assigned before the control is configured, so code elsewhere on the
         ' page sees this same instance.
@@ -30,13 +29,11 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         CType(ctrl, IAttributeAccessor).SetAttribute("class", "NewButton")
         ctrl.Value = "Clear [Alt+C]"
         CType(ctrl, IAttributeAccessor).SetAttribute("style", "height: 35px; width: 90px;")
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <System.Diagnostics.DebuggerNonUserCode()>
     Private Function __BuildControlbtnRegClose() As HtmlInputButton
-        Dim result As HtmlInputButton
         Dim ctrl As HtmlInputButton = New HtmlInputButton()
         btnRegClose = ctrl
         ctrl.TemplateControl = Me
@@ -48,8 +45,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         CType(ctrl, IAttributeAccessor).SetAttribute("class", "NewButton")
         ctrl.Value = "Close [Alt+O]"
         CType(ctrl, IAttributeAccessor).SetAttribute("style", "height: 35px; width: 90px;")
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     ''' <summary>
@@ -172,13 +168,11 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
     ''' </summary>
     <System.Diagnostics.DebuggerNonUserCode()>
     Private Function __BuildControlUPDpanel() As UpdatePanel
-        Dim result As UpdatePanel
         Dim ctrl As UpdatePanel = New UpdatePanel()
         UPDpanel = ctrl
         ctrl.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control9))
         ctrl.ID = "UPDpanel"
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     ''' <summary>
@@ -187,26 +181,22 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
     ''' </summary>
     <System.Diagnostics.DebuggerNonUserCode()>
     Private Function __BuildControlhdnSegmentNo() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As HtmlInputHidden = New HtmlInputHidden()
         hdnSegmentNo = ctrl
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hdnSegmentNo"
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <System.Diagnostics.DebuggerNonUserCode()>
     Private Function __BuildControlhdnparam() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As HtmlInputHidden = New HtmlInputHidden()
         hdnparam = ctrl
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hdnparam"
         ' Starts as "N" on each fresh render.
         ctrl.Value = "N"
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     ''' <summary>
@@ -214,7 +204,6 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
     ''' </summary>
     <System.Diagnostics.DebuggerNonUserCode()>
     Private Function __BuildControlbtnCloseImgUpload() As HtmlInputButton
-        Dim result As HtmlInputButton
         Dim ctrl As HtmlInputButton = New HtmlInputButton()
         btnCloseImgUpload = ctrl
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "button")
@@ -222,8 +211,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctrl.ID = "btnCloseImgUpload"
         ctrl.Value = "Back"
         CType(ctrl, IAttributeAccessor).SetAttribute("style", "display: none; right: 3%; position: absolute; margin-top: 6px")
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     ''' <summary>
@@ -232,7 +220,6 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
     ''' </summary>
     <System.Diagnostics.DebuggerNonUserCode()>
     Private Function __BuildControlform1() As HtmlForm
-        Dim result As HtmlForm
         Dim ctrl As HtmlForm = New HtmlForm()
         form1 = ctrl
         ctrl.ID = "form1"
@@ -259,8 +246,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ' These frames are plain markup, not server controls, so server code cannot reach them by
         ' ID.
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    <iframe id=""divPhotoCapture"" style=""padding: 0px 0px 0px 0px; display: none;""></iframe>" & vbCrLf & "    <iframe id=""CallingPageDiv1"" style=""width: 700px; height: 600px; border: 0px; display: none"">" & vbCrLf & "    </iframe>" & vbCrLf & "    "))
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     ''' <summary>
@@ -307,8 +293,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
     ''' </summary>
     <System.Diagnostics.DebuggerNonUserCode()>
     Public Overrides Function GetTypeHashCode() As Integer
-        Dim result As Integer = -2135723099
-        Return result
+        Return -2135723099
     End Function
 
     <System.Diagnostics.DebuggerNonUserCode()>
