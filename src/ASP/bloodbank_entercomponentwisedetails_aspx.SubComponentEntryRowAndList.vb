@@ -39,7 +39,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctrl.Attributes("HeaderStyle-HorizontalAlign") = "left"
         ctrl.Attributes("disabled") = "disabled"
         ctrl.Attributes("autocomplete") = "off"
-        ctrl.TabIndex = CType(11, Short)
+        ctrl.TabIndex = 11
         ctrl.Attributes("spellcheck") = "false"
         ctrl.Attributes("placeholder") = "Type"
         ctrl.Attributes("Style") = "text-align: left; padding-right: 2px; margin-left: 5px;"
@@ -102,9 +102,9 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctrl.Attributes("HeaderStyle-HorizontalAlign") = "right"
         ctrl.Attributes("disabled") = "disabled"
         ctrl.Attributes("class") = "two-digit Mandatory"
-        ctrl.TabIndex = CType(12, Short)
+        ctrl.TabIndex = 12
         ctrl.Attributes("placeholder") = "Bag #"
-        ctrl.Attributes("Style") = "margin-left: 5px;" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                    text-align: left; padding-right: 2px; color: Black; width: 90px;"
+        ctrl.Attributes("Style") = "margin-left: 5px;" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                    text-align: left; padding-right: 2px; color: Black; width: 90px;"
         ctrl.Attributes("AutoComplete") = "Off"
         ctrl.MaxLength = 20
         ctrl.Attributes("size") = "12"
@@ -147,7 +147,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctrl.ID = "txtComponentBloodVolume"
         ctrl.Attributes("HeaderStyle-HorizontalAlign") = "right"
         ctrl.Attributes("class") = "two-digit Mandatory"
-        ctrl.TabIndex = CType(13, Short)
+        ctrl.TabIndex = 13
         ctrl.Attributes("placeholder") = "Volume"
         ctrl.Attributes("Style") = "text-align: right; width: 50%;"
         ctrl.Attributes("AutoComplete") = "Off"
@@ -175,9 +175,9 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctrl.Attributes("disabled") = "disabled"
         ctrl.Attributes("HeaderStyle-HorizontalAlign") = "right"
         ctrl.Attributes("class") = "two-digit Mandatory"
-        ctrl.TabIndex = CType(14, Short)
+        ctrl.TabIndex = 14
         ctrl.Attributes("placeholder") = "Blood %"
-        ctrl.Attributes("Style") = "text-align: right;" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                    color: Black; width: 50%"
+        ctrl.Attributes("Style") = "text-align: right;" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                    color: Black; width: 50%"
         ctrl.Attributes("AutoComplete") = "Off"
         ctrl.MaxLength = 10
         ctrl.Attributes("size") = "5"
@@ -204,7 +204,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctrl.Attributes("onclick") = "javascript:NewCal('rptItemSelection_txtComponentExpiryDate','ddmmyyyy')"
         ctrl.Attributes("HeaderStyle-HorizontalAlign") = "right"
         ctrl.Attributes("class") = "two-digit Mandatory"
-        ctrl.TabIndex = CType(15, Short)
+        ctrl.TabIndex = 15
         ctrl.Attributes("placeholder") = "Expiry Date"
         ctrl.Attributes("Style") = "text-align: left; color: Black; width: 85%;"
         ctrl.Attributes("AutoComplete") = "Off"
@@ -231,7 +231,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctrl.ID = "txtSegmentNo"
         ctrl.Attributes("HeaderStyle-HorizontalAlign") = "right"
         ctrl.Attributes("class") = "two-digit Mandatory"
-        ctrl.TabIndex = CType(16, Short)
+        ctrl.TabIndex = 16
         ctrl.Attributes("placeholder") = "Segment#"
         ctrl.Attributes("Style") = "text-align: left; color: Black; width: 80%;"
         ctrl.Attributes("AutoComplete") = "Off"
@@ -275,7 +275,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctrl.ID = "txtComponentRack"
         ctrl.Attributes("HeaderStyle-HorizontalAlign") = "right"
         ctrl.Attributes("class") = "two-digit Mandatory"
-        ctrl.TabIndex = CType(17, Short)
+        ctrl.TabIndex = 17
         ctrl.Attributes("placeholder") = "Rack#"
         ctrl.Attributes("Style") = "text-align: left; color: Black; width: 90%;"
         ctrl.Attributes("AutoComplete") = "Off"
@@ -317,7 +317,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctrl.TemplateControl = Me
         ctrl.ApplyStyleSheetSkin(Me)
         ctrl.ID = "txtComponentRemarks"
-        ctrl.TabIndex = CType(18, Short)
+        ctrl.TabIndex = 18
         ctrl.Width = New Global.System.Web.UI.WebControls.Unit(90.0R, Global.System.Web.UI.WebControls.UnitType.Percentage)
         ctrl.Attributes("placeholder") = "Remarks"
         ctrl.Attributes("Style") = "text-align: left; resize: none; height: 15px;"
@@ -346,7 +346,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctrl.ImageUrl = "../Img/OK.png"
         ctrl.Attributes("Style") = "padding: 2px; cursor: pointer;"
         ctrl.CommandName = "AddRow"
-        ctrl.TabIndex = CType(19, Short)
+        ctrl.TabIndex = 19
         ctrl.CssClass = "NewButton SepAddNew"
         ctrl.ID = "imgAdd"
         ctrl.ToolTip = "Add Item"
@@ -388,7 +388,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctrl.ImageUrl = "../img/boxclose.png"
         ctrl.ID = "imgClear"
         ctrl.CssClass = "NewButton"
-        ctrl.TabIndex = CType(20, Short)
+        ctrl.TabIndex = 20
         ctrl.Attributes("Style") = "padding: 0px; cursor: pointer;"
         ctrl.ToolTip = "Clear"
         ctrl.CommandName = "ClearRow"
@@ -413,21 +413,21 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         __parser.AddParsedSubObject(__ctrl1)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                "))
 
         Dim __ctrl5 As System.Web.UI.HtmlControls.HtmlInputHidden
         __ctrl5 = Me.__BuildControl__control79
 
         __parser.AddParsedSubObject(__ctrl5)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                "))
 
         Dim __ctrl12 As System.Web.UI.HtmlControls.HtmlInputHidden
         __ctrl12 = Me.__BuildControl__control80
 
         __parser.AddParsedSubObject(__ctrl12)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                "))
 
         Dim __ctrl2 As System.Web.UI.HtmlControls.HtmlInputHidden
         __ctrl2 = Me.__BuildControl__control81
@@ -441,14 +441,14 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         __parser.AddParsedSubObject(__ctrl7)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                "))
 
         Dim __ctrl11 As System.Web.UI.HtmlControls.HtmlInputHidden
         __ctrl11 = Me.__BuildControl__control83
 
         __parser.AddParsedSubObject(__ctrl11)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                "))
 
         Dim __ctrl9 As System.Web.UI.HtmlControls.HtmlInputHidden
         __ctrl9 = Me.__BuildControl__control84
@@ -462,7 +462,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         __parser.AddParsedSubObject(__ctrl14)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                "))
 
         Dim __ctrl18 As System.Web.UI.HtmlControls.HtmlInputHidden
         __ctrl18 = Me.__BuildControl__control86
@@ -497,7 +497,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         __parser.AddParsedSubObject(__ctrl15)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                "))
 
         Dim __ctrl19 As System.Web.UI.HtmlControls.HtmlInputHidden
         __ctrl19 = Me.__BuildControl__control91
@@ -511,7 +511,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         __parser.AddParsedSubObject(__ctrl16)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                "))
 
         Dim __ctrl22 As System.Web.UI.HtmlControls.HtmlInputHidden
         __ctrl22 = Me.__BuildControl__control93
@@ -539,7 +539,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         __parser.AddParsedSubObject(__ctrl4)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                "))
 
         Dim __ctrl20 As System.Web.UI.WebControls.ImageButton
         __ctrl20 = Me.__BuildControl__control97
@@ -610,7 +610,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         __parser.AddParsedSubObject(__ctrl78)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                            "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                            "))
 
         Dim __ctrl79 As System.Web.UI.HtmlControls.HtmlInputHidden
         __ctrl79 = Me.__BuildControl__control21
@@ -627,7 +627,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         __parser.AddParsedSubObject(__ctrl81)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                            "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                            "))
 
         Dim __ctrl82 As System.Web.UI.HtmlControls.HtmlInputHidden
         __ctrl82 = Me.__BuildControl__control24
@@ -644,7 +644,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         __parser.AddParsedSubObject(__ctrl3)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                            "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                            "))
 
         Dim __ctrl4 As System.Web.UI.HtmlControls.HtmlInputHidden
         __ctrl4 = Me.__BuildControl__control27
@@ -671,22 +671,22 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         __parser.AddParsedSubObject(__ctrl8)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                        </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                        <td style=""width: 10%; paddi" & _
-                "ng-left: 10px;"" align=""left"">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                            "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                        </td>" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                        <td style=""width: 10%; paddi" & _
+                "ng-left: 10px;"" align=""left"">" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                            "))
 
         Dim __ctrl13 As System.Web.UI.WebControls.Label
         __ctrl13 = Me.__BuildControl__control32
 
         __parser.AddParsedSubObject(__ctrl13)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                            "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                            "))
 
         Dim __ctrl16 As System.Web.UI.HtmlControls.HtmlInputHidden
         __ctrl16 = Me.__BuildControl__control33
 
         __parser.AddParsedSubObject(__ctrl16)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                            "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                            "))
 
         Dim __ctrl17 As System.Web.UI.HtmlControls.HtmlInputHidden
         __ctrl17 = Me.__BuildControl__control34
@@ -713,7 +713,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         __parser.AddParsedSubObject(__ctrl19)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                            "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                            "))
 
         Dim __ctrl11 As System.Web.UI.HtmlControls.HtmlInputHidden
         __ctrl11 = Me.__BuildControl__control39
@@ -730,22 +730,22 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         __parser.AddParsedSubObject(__ctrl12)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                        </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                        "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                        </td>" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                        "))
 
         Dim __ctrl21 As System.Web.UI.HtmlControls.HtmlTableCell
         __ctrl21 = Me.__BuildControl__control42
 
         __parser.AddParsedSubObject(__ctrl21)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                        <td width=""5px"" align=""right """ & _
-                ">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                            "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                        <td width=""5px"" align=""right """ & _
+                ">" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                            "))
 
         Dim __ctrl22 As System.Web.UI.WebControls.ImageButton
         __ctrl22 = Me.__BuildControl__control44
 
         __parser.AddParsedSubObject(__ctrl22)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                        </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                        <td width=""5px"">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                            "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                        </td>" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                        <td width=""5px"">" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                            "))
 
         Dim __ctrl23 As System.Web.UI.WebControls.ImageButton
         __ctrl23 = Me.__BuildControl__control45
@@ -759,7 +759,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         __parser.AddParsedSubObject(__ctrl24)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                            </div>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                        </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                    </tr>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                            </div>" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                        </td>" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                    </tr>" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                "))
 
     End Sub
 
@@ -781,10 +781,10 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         ctrl.ID = "txtComponentName"
         ctrl.Attributes("HeaderStyle-HorizontalAlign") = "left"
         ctrl.Attributes("autocomplete") = "off"
-        ctrl.TabIndex = CType(10, Short)
+        ctrl.TabIndex = 10
         ctrl.Attributes("spellcheck") = "false"
         ctrl.Attributes("placeholder") = "Component"
-        ctrl.Attributes("Style") = "text-align: left;" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                padding-right: 2px;"
+        ctrl.Attributes("Style") = "text-align: left;" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                padding-right: 2px;"
         ctrl.Attributes("size") = "10"
         ctrl.Attributes("onkeypress") = "return ValidAlphabet(event);"
         Return ctrl

@@ -15,8 +15,8 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         __ctrl = New Global.System.Web.UI.DataBoundLiteralControl(2, 1)
         __ctrl.TemplateControl = Me
-        __ctrl.SetStaticString(0, Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                            </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                            <td style=""width: 10%;"" align=""right"">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                ")
-        __ctrl.SetStaticString(1, Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                ")
+        __ctrl.SetStaticString(0, Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                            </td>" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                            <td style=""width: 10%;"" align=""right"">" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                ")
+        __ctrl.SetStaticString(1, Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                ")
         AddHandler __ctrl.DataBinding, New Global.System.EventHandler(AddressOf Me.__DataBind__control61)
         Return __ctrl
     End Function
@@ -73,8 +73,8 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         __ctrl = New Global.System.Web.UI.DataBoundLiteralControl(2, 1)
         __ctrl.TemplateControl = Me
-        __ctrl.SetStaticString(0, Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                            </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                            <td style=""width: 12%;"" align=""right"">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                ")
-        __ctrl.SetStaticString(1, Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                ")
+        __ctrl.SetStaticString(0, Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                            </td>" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                            <td style=""width: 12%;"" align=""right"">" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                ")
+        __ctrl.SetStaticString(1, Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                ")
         AddHandler __ctrl.DataBinding, New Global.System.EventHandler(AddressOf Me.__DataBind__control63)
         Return __ctrl
     End Function
@@ -218,8 +218,8 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         __ctrl = New Global.System.Web.UI.DataBoundLiteralControl(2, 1)
         __ctrl.TemplateControl = Me
-        __ctrl.SetStaticString(0, Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                            </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                            <td style=""width: 8%;"" align=""left"">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                ")
-        __ctrl.SetStaticString(1, Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                ")
+        __ctrl.SetStaticString(0, Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                            </td>" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                            <td style=""width: 8%;"" align=""left"">" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                ")
+        __ctrl.SetStaticString(1, Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                ")
         AddHandler __ctrl.DataBinding, New Global.System.EventHandler(AddressOf Me.__DataBind__control68)
         Return __ctrl
     End Function
@@ -276,8 +276,8 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         __ctrl = New Global.System.Web.UI.DataBoundLiteralControl(2, 1)
         __ctrl.TemplateControl = Me
-        __ctrl.SetStaticString(0, Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                            </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                            <td style=""width: 8%;"" align=""left"">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                ")
-        __ctrl.SetStaticString(1, Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                ")
+        __ctrl.SetStaticString(0, Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                            </td>" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                            <td style=""width: 8%;"" align=""left"">" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                ")
+        __ctrl.SetStaticString(1, Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                ")
         AddHandler __ctrl.DataBinding, New Global.System.EventHandler(AddressOf Me.__DataBind__control70)
         Return __ctrl
     End Function
@@ -363,8 +363,8 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         __ctrl = New Global.System.Web.UI.DataBoundLiteralControl(2, 1)
         __ctrl.TemplateControl = Me
-        __ctrl.SetStaticString(0, Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                            </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                            <td style=""width: 12%;"" align=""left"">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                ")
-        __ctrl.SetStaticString(1, Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                ")
+        __ctrl.SetStaticString(0, Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                            </td>" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                            <td style=""width: 12%;"" align=""left"">" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                ")
+        __ctrl.SetStaticString(1, Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                ")
         AddHandler __ctrl.DataBinding, New Global.System.EventHandler(AddressOf Me.__DataBind__control73)
         Return __ctrl
     End Function
@@ -527,7 +527,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         __ctrl4 = Me.__BuildControl__control53
         __parser.AddParsedSubObject(__ctrl4)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                "))
 
         __ctrl5 = Me.__BuildControl__control54
         __parser.AddParsedSubObject(__ctrl5)
@@ -538,7 +538,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         __ctrl7 = Me.__BuildControl__control56
         __parser.AddParsedSubObject(__ctrl7)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                "))
 
         __ctrl8 = Me.__BuildControl__control57
         __parser.AddParsedSubObject(__ctrl8)
@@ -549,7 +549,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         __ctrl10 = Me.__BuildControl__control59
         __parser.AddParsedSubObject(__ctrl10)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                "))
 
         __ctrl11 = Me.__BuildControl__control60
         __parser.AddParsedSubObject(__ctrl11)
@@ -571,12 +571,12 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         __ctrl16 = Me.__BuildControl__control65
         __parser.AddParsedSubObject(__ctrl16)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                "))
 
         __ctrl17 = Me.__BuildControl__control66
         __parser.AddParsedSubObject(__ctrl17)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                "))
 
         __ctrl18 = Me.__BuildControl__control67
         __parser.AddParsedSubObject(__ctrl18)
@@ -593,7 +593,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         __ctrl22 = Me.__BuildControl__control71
         __parser.AddParsedSubObject(__ctrl22)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                "))
 
         __ctrl23 = Me.__BuildControl__control72
         __parser.AddParsedSubObject(__ctrl23)
@@ -614,7 +614,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         __ctrl27 = Me.__BuildControl__control76
         __parser.AddParsedSubObject(__ctrl27)
 
-        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                            </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                        </tr>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                    "))
+        __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                            </td>" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                        </tr>" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                    "))
 
     End Sub
 
@@ -636,10 +636,10 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         __ctrl.ID = "txtComponentName"
         CType(__ctrl, Global.System.Web.UI.IAttributeAccessor).SetAttribute("HeaderStyle-HorizontalAlign", "left")
         CType(__ctrl, Global.System.Web.UI.IAttributeAccessor).SetAttribute("autocomplete", "off")
-        __ctrl.TabIndex = CType(10, Short)
+        __ctrl.TabIndex = 10
         CType(__ctrl, Global.System.Web.UI.IAttributeAccessor).SetAttribute("spellcheck", "false")
         CType(__ctrl, Global.System.Web.UI.IAttributeAccessor).SetAttribute("placeholder", "Component")
-        CType(__ctrl, Global.System.Web.UI.IAttributeAccessor).SetAttribute("Style", "text-align: left;" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                                                    padding-right: 2px;")
+        CType(__ctrl, Global.System.Web.UI.IAttributeAccessor).SetAttribute("Style", "text-align: left;" & Global.Microsoft.VisualBasic.ControlChars.CrLf & "                                                                                    padding-right: 2px;")
         CType(__ctrl, Global.System.Web.UI.IAttributeAccessor).SetAttribute("size", "10")
         CType(__ctrl, Global.System.Web.UI.IAttributeAccessor).SetAttribute("onkeypress", "return ValidAlphabet(event);")
         Return __ctrl
