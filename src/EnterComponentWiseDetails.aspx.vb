@@ -233,7 +233,7 @@ Partial Class BloodBank_EnterComponentWiseDetails
                     RunScript("SetDatatable();", True)
                     ' Example: saved volumes of 200.4, 149.6 and 0 give 200 + 150 = 350. Rows that
                     ' round to zero or below are skipped.
-                    hidTotalBloodUtrilized.Value = CType(0, String)
+                    hidTotalBloodUtrilized.Value = "0"
                     Dim _TotalUtrilizedBloodQty As Integer = 0
                     For K As Integer = 0 To rptItemSelection.Items.Count - 1
                         _TotalUtrilizedBloodQty = Math.Round(Val(DirectCast(rptItemSelection.Items(K).FindControl("hidComponentBloodVolume"), HtmlInputHidden).Value))
@@ -275,7 +275,7 @@ Partial Class BloodBank_EnterComponentWiseDetails
             Else
                 ' New separation: an empty list is bound and nothing is locked.
                 FillRepeater()
-                hidTotalBloodUtrilized.Value = CType(0, String)
+                hidTotalBloodUtrilized.Value = "0"
                 Session("statusBaseControl") = ""
                 txtProcessedBy.Focus()
 
@@ -634,7 +634,7 @@ Partial Class BloodBank_EnterComponentWiseDetails
                     RunScript("SetDatatable();", True)
                     ' The total is recomputed from the rebound rows each time rather than
                     ' adjusted, so it stays in step after adds, edits and deletes.
-                    hidTotalBloodUtrilized.Value = CType(0, String)
+                    hidTotalBloodUtrilized.Value = "0"
                     Dim _TotalUtrilizedBloodQty As Integer = 0
                     For K As Integer = 0 To rptItemSelection.Items.Count - 1
                         _TotalUtrilizedBloodQty = Math.Round(Val(DirectCast(rptItemSelection.Items(K).FindControl("hidComponentBloodVolume"), HtmlInputHidden).Value))
@@ -687,7 +687,7 @@ Partial Class BloodBank_EnterComponentWiseDetails
                     _CompAlterRepDetatadble.AcceptChanges()
                     rptItemSelection.DataSource = _CompAlterRepDetatadble
                     rptItemSelection.DataBind()
-                    hidTotalBloodUtrilized.Value = CType(0, String)
+                    hidTotalBloodUtrilized.Value = "0"
                     Dim _TotalUtrilizedBloodQty As Integer = 0
                     For K As Integer = 0 To rptItemSelection.Items.Count - 1
                         _TotalUtrilizedBloodQty = Math.Round(Val(DirectCast(rptItemSelection.Items(K).FindControl("hidComponentBloodVolume"), HtmlInputHidden).Value))
@@ -1519,7 +1519,7 @@ Partial Class BloodBank_EnterComponentWiseDetails
                     _childRepeater.DataBind()
 
                     RunScript("SetDatatable();", True)
-                    hidTotalBloodUtrilized.Value = CType(0, String)
+                    hidTotalBloodUtrilized.Value = "0"
                     Dim _TotalUtrilizedBloodQty As Integer = 0
                     For K As Integer = 0 To rptItemSelection.Items.Count - 1
                         _TotalUtrilizedBloodQty = Math.Round(Val(DirectCast(rptItemSelection.Items(K).FindControl("hidComponentBloodVolume"), HtmlInputHidden).Value))

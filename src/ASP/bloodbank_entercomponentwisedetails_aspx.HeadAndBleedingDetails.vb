@@ -39,7 +39,7 @@ Namespace ASP
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control3() As HtmlTitle
             Dim __ctrl As New HtmlTitle()
-            Dim __parser As IParserAccessor = CType(__ctrl, IParserAccessor)
+            Dim __parser As IParserAccessor = __ctrl
             __parser.AddParsedSubObject(New LiteralControl("Blood Bank :: Bleeding Details Entry Form"))
             Return __ctrl
         End Function
@@ -92,7 +92,7 @@ Namespace ASP
             Dim __ctrl As New HtmlHead("head")
             Dim titleControl As HtmlTitle = Me.__BuildControl__control3()
             Dim iconLink, styleLink, statusMenuLink, patientRecordLink, jqueryUiLink As HtmlLink
-            Dim __parser As IParserAccessor = CType(__ctrl, IParserAccessor)
+            Dim __parser As IParserAccessor = __ctrl
             __parser.AddParsedSubObject(titleControl)
             iconLink = Me.__BuildControl__control4()
             __parser.AddParsedSubObject(iconLink)
@@ -130,7 +130,7 @@ Namespace ASP
             divPatientTitle = __ctrl
             CType(__ctrl, IAttributeAccessor).SetAttribute("class", "TitleDisplay")
             __ctrl.ID = "divPatientTitle"
-            Dim __parser As IParserAccessor = CType(__ctrl, IParserAccessor)
+            Dim __parser As IParserAccessor = __ctrl
             __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "        Component Wise Blood Bag - Entry Form" & vbCrLf & "    "))
             Return __ctrl
         End Function
@@ -439,7 +439,7 @@ Namespace ASP
             CType(__ctrl, IAttributeAccessor).SetAttribute("Style", "")
             __ctrl.GroupingText = "Findings"
             Dim infectionsList As CheckBoxList
-            Dim __parser As IParserAccessor = CType(__ctrl, IParserAccessor)
+            Dim __parser As IParserAccessor = __ctrl
             __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                                                "))
             infectionsList = Me.__BuildControlChkInfections()
             __parser.AddParsedSubObject(infectionsList)
@@ -457,7 +457,7 @@ Namespace ASP
             __ctrl.Wrap = False
             CType(__ctrl, IAttributeAccessor).SetAttribute("Style", "text-align: left;")
             Dim diagnosisPanel As Panel
-            Dim __parser As IParserAccessor = CType(__ctrl, IParserAccessor)
+            Dim __parser As IParserAccessor = __ctrl
             __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(48147, 281, True))
             diagnosisPanel = Me.__BuildControlPNLdiagnosis()
             __parser.AddParsedSubObject(diagnosisPanel)

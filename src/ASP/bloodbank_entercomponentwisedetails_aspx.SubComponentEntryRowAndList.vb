@@ -564,17 +564,11 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
         ctrl.TemplateControl = Me
 
-        Dim __t As Global.System.Web.UI.CompiledTemplateBuilder = New Global.System.Web.UI.CompiledTemplateBuilder(AddressOf Me.__BuildControl__control47)
+        ctrl.HeaderTemplate = New Global.System.Web.UI.CompiledTemplateBuilder(AddressOf Me.__BuildControl__control47)
 
-        ctrl.HeaderTemplate = __t
+        ctrl.ItemTemplate = New Global.System.Web.UI.CompiledTemplateBuilder(AddressOf Me.__BuildControl__control49)
 
-        Dim __t4 As Global.System.Web.UI.CompiledTemplateBuilder = New Global.System.Web.UI.CompiledTemplateBuilder(AddressOf Me.__BuildControl__control49)
-
-        ctrl.ItemTemplate = __t4
-
-        Dim __t7 As Global.System.Web.UI.CompiledTemplateBuilder = New Global.System.Web.UI.CompiledTemplateBuilder(AddressOf Me.__BuildControl__control77)
-
-        ctrl.FooterTemplate = __t7
+        ctrl.FooterTemplate = New Global.System.Web.UI.CompiledTemplateBuilder(AddressOf Me.__BuildControl__control77)
         ctrl.ID = "rptr_CompAlter"
         Return ctrl
     End Function

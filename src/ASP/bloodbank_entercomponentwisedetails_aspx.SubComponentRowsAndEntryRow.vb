@@ -515,7 +515,7 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
         Dim __parser As Global.System.Web.UI.IParserAccessor
 
         __ctrl1 = Me.__BuildControl__control50
-        __parser = CType(__ctrl, Global.System.Web.UI.IParserAccessor)
+        __parser = __ctrl
         __parser.AddParsedSubObject(__ctrl1)
 
         __ctrl2 = Me.__BuildControl__control51
