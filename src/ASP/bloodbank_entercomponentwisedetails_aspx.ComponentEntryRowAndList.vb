@@ -239,32 +239,32 @@ Partial Public Class bloodbank_entercomponentwisedetails_aspx
 
     <DebuggerNonUserCode()>
     Private Sub __BuildControl__control98(ByVal container As Control)
-        Dim itemBox, volumeBox, bloodPerBox, expiryBox, segmentBox As TextBox
+        Dim componentNameBox, volumeBox, bloodPerBox, expiryBox, segmentBox As TextBox
         Dim segmentHidden As HtmlInputHidden
         Dim rackBox As TextBox
         Dim rackHidden As HtmlInputHidden
         Dim remarksBox As TextBox
         Dim addButton As ImageButton
-        Dim slnoHidden, itemHidden1 As HtmlInputHidden
+        Dim slnoHidden, componentNameActiveHidden As HtmlInputHidden
         Dim clearButton As ImageButton
-        Dim itemHidden2, itemHidden3 As HtmlInputHidden
+        Dim componentNameHideHidden, expiryDayHidden As HtmlInputHidden
         Dim typeNameBox As TextBox
         Dim typeActiveHidden, typeHideHidden As HtmlInputHidden
         Dim bagNoBox As TextBox
         Dim bagNoHidden As HtmlInputHidden
         Dim parser As IParserAccessor = container
         parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(63612, 466, True))
-        itemBox = __BuildControl__control99()
-        parser.AddParsedSubObject(itemBox)
+        componentNameBox = __BuildControl__control99()
+        parser.AddParsedSubObject(componentNameBox)
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                                            "))
-        itemHidden1 = __BuildControl__control100()
-        parser.AddParsedSubObject(itemHidden1)
+        componentNameActiveHidden = __BuildControl__control100()
+        parser.AddParsedSubObject(componentNameActiveHidden)
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                                            "))
-        itemHidden2 = __BuildControl__control101()
-        parser.AddParsedSubObject(itemHidden2)
+        componentNameHideHidden = __BuildControl__control101()
+        parser.AddParsedSubObject(componentNameHideHidden)
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                                            "))
-        itemHidden3 = __BuildControl__control102()
-        parser.AddParsedSubObject(itemHidden3)
+        expiryDayHidden = __BuildControl__control102()
+        parser.AddParsedSubObject(expiryDayHidden)
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                                        </td>" & vbCrLf & "                                                        <td width=""10%"" style=""text-align: left"">" & vbCrLf & "                                                            "))
         typeNameBox = __BuildControl__control103()
         parser.AddParsedSubObject(typeNameBox)
